@@ -155,7 +155,7 @@ Partial Public Class frmKey
                                               MakeKey(SecurityStr, _
                                               CType(ResultsReader.Item("f1"), Byte())), _
                                               CType(ResultsReader.Item("f2"), Byte()))
-                        diffDays = DateTime.Parse(theKey).AddDays(30).DayOfYear - Today.DayOfYear
+                        diffDays = (DateTime.Parse(theKey).AddDays(30).Date - Today).Days
                     End If
                 End While
 

@@ -24,6 +24,7 @@ Public Class frmSplash
 
     Private Sub tmrSplash_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrSplash.Tick
         tmrSplash.Enabled = False
+        If m_MainProgramReady Then m_MainForm.Enabled = True
         Call Me.Close()
     End Sub
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class scratch
+Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -22,6 +22,26 @@ Partial Class scratch
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
+        Me.ILicons = New System.Windows.Forms.ImageList(Me.components)
+        Me.StatusBar1 = New System.Windows.Forms.StatusBar
+        Me.StatusBarPanel1 = New System.Windows.Forms.StatusBarPanel
+        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrClipboard = New System.Windows.Forms.Timer(Me.components)
+        Me.ToolBar1 = New System.Windows.Forms.ToolBar
+        Me.btnNewCat = New System.Windows.Forms.ToolBarButton
+        Me.btnEditCat = New System.Windows.Forms.ToolBarButton
+        Me.btnNewPass = New System.Windows.Forms.ToolBarButton
+        Me.btnNewSite = New System.Windows.Forms.ToolBarButton
+        Me.btnEdit = New System.Windows.Forms.ToolBarButton
+        Me.btnLaunch = New System.Windows.Forms.ToolBarButton
+        Me.btnWizard = New System.Windows.Forms.ToolBarButton
+        Me.btnOptions = New System.Windows.Forms.ToolBarButton
+        Me.btnPrint = New System.Windows.Forms.ToolBarButton
+        Me.btnImport = New System.Windows.Forms.ToolBarButton
+        Me.btnAbout = New System.Windows.Forms.ToolBarButton
+        CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.RBLogin2 = New System.Windows.Forms.RadioButton
         Me.RBLogin1 = New System.Windows.Forms.RadioButton
         Me.Label6 = New System.Windows.Forms.Label
@@ -40,6 +60,99 @@ Partial Class scratch
         Me.tvwRoot = New System.Windows.Forms.TreeView
         Me.cmdHide = New System.Windows.Forms.Button
         Me.SuspendLayout()
+        '
+        'ILicons
+        '
+        Me.ILicons.ImageStream = CType(resources.GetObject("ILicons.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ILicons.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'StatusBar1
+        '
+        Me.StatusBar1.Location = New System.Drawing.Point(0, 547)
+        Me.StatusBar1.Name = "StatusBar1"
+        Me.StatusBar1.Panels.AddRange(New System.Windows.Forms.StatusBarPanel() {Me.StatusBarPanel1})
+        Me.StatusBar1.ShowPanels = True
+        Me.StatusBar1.Size = New System.Drawing.Size(670, 22)
+        Me.StatusBar1.TabIndex = 63
+        '
+        'StatusBarPanel1
+        '
+        Me.StatusBarPanel1.AutoSize = System.Windows.Forms.StatusBarPanelAutoSize.Spring
+        Me.StatusBarPanel1.Name = "StatusBarPanel1"
+        '
+        'Timer2
+        '
+        Me.Timer2.Interval = 1000
+        '
+        'tmrClipboard
+        '
+        Me.tmrClipboard.Interval = 120000
+        '
+        'ToolBar1
+        '
+        Me.ToolBar1.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.btnNewCat, Me.btnEditCat, Me.btnNewPass, Me.btnNewSite, Me.btnEdit, Me.btnLaunch, Me.btnWizard, Me.btnOptions, Me.btnPrint, Me.btnImport, Me.btnAbout})
+        Me.ToolBar1.ButtonSize = New System.Drawing.Size(56, 26)
+        Me.ToolBar1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolBar1.Name = "ToolBar1"
+        Me.ToolBar1.ShowToolTips = True
+        Me.ToolBar1.Size = New System.Drawing.Size(670, 38)
+        Me.ToolBar1.TabIndex = 64
+        Me.ToolBar1.TextAlign = System.Windows.Forms.ToolBarTextAlign.Right
+        '
+        'btnNewCat
+        '
+        Me.btnNewCat.Tag = "newcat"
+        Me.btnNewCat.Text = "New Category"
+        '
+        'btnEditCat
+        '
+        Me.btnEditCat.Tag = "editcat"
+        Me.btnEditCat.Text = "Edit Category"
+        '
+        'btnNewPass
+        '
+        Me.btnNewPass.Tag = "newpass"
+        Me.btnNewPass.Text = "New Password"
+        '
+        'btnNewSite
+        '
+        Me.btnNewSite.Tag = "newsite"
+        Me.btnNewSite.Text = "New Website"
+        '
+        'btnEdit
+        '
+        Me.btnEdit.Tag = "edit"
+        Me.btnEdit.Text = "Edit"
+        '
+        'btnLaunch
+        '
+        Me.btnLaunch.Tag = "launch"
+        Me.btnLaunch.Text = "Launch"
+        '
+        'btnWizard
+        '
+        Me.btnWizard.Tag = "wizard"
+        Me.btnWizard.Text = "Shortcut Wizard"
+        '
+        'btnOptions
+        '
+        Me.btnOptions.Tag = "options"
+        Me.btnOptions.Text = "Options"
+        '
+        'btnPrint
+        '
+        Me.btnPrint.Tag = "print"
+        Me.btnPrint.Text = "Print/Export"
+        '
+        'btnImport
+        '
+        Me.btnImport.Tag = "import"
+        Me.btnImport.Text = "Import"
+        '
+        'btnAbout
+        '
+        Me.btnAbout.Tag = "about"
+        Me.btnAbout.Text = "About"
         '
         'RBLogin2
         '
@@ -183,6 +296,7 @@ Partial Class scratch
         '
         Me.tvwRoot.BackColor = System.Drawing.SystemColors.Window
         Me.tvwRoot.ForeColor = System.Drawing.SystemColors.MenuText
+        Me.tvwRoot.ImageList = Me.ILicons
         Me.tvwRoot.ImeMode = System.Windows.Forms.ImeMode.AlphaFull
         Me.tvwRoot.ItemHeight = 18
         Me.tvwRoot.Location = New System.Drawing.Point(-2, 75)
@@ -199,11 +313,13 @@ Partial Class scratch
         Me.cmdHide.TabIndex = 62
         Me.cmdHide.Text = "Hide"
         '
-        'scratch
+        'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(670, 569)
+        Me.Controls.Add(Me.ToolBar1)
+        Me.Controls.Add(Me.StatusBar1)
         Me.Controls.Add(Me.cmdHide)
         Me.Controls.Add(Me.tvwRoot)
         Me.Controls.Add(Me.RBLogin2)
@@ -221,8 +337,9 @@ Partial Class scratch
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
-        Me.Name = "scratch"
-        Me.Text = "scratch"
+        Me.Name = "frmMain"
+        Me.Text = "pwdvault"
+        CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -244,4 +361,21 @@ Partial Class scratch
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents tvwRoot As System.Windows.Forms.TreeView
     Friend WithEvents cmdHide As System.Windows.Forms.Button
+    Friend WithEvents ILicons As System.Windows.Forms.ImageList
+    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
+    Friend WithEvents StatusBarPanel1 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents tmrClipboard As System.Windows.Forms.Timer
+    Friend WithEvents ToolBar1 As System.Windows.Forms.ToolBar
+    Friend WithEvents btnNewCat As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnEditCat As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnNewPass As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnNewSite As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnEdit As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnLaunch As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnWizard As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnOptions As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnPrint As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnImport As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnAbout As System.Windows.Forms.ToolBarButton
 End Class
