@@ -75,13 +75,18 @@ Public Class frmMain
         Return Unlocked
     End Function
 
-    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
-        If Starting AndAlso value Then
-            Unlocked = True
-        Else
-            MyBase.SetVisibleCore(value)
-        End If
-    End Sub
+    Public Shadows Property Visible() As Boolean
+        Get
+            Return MyBase.Visible
+        End Get
+        Set(ByVal value As Boolean)
+            If Starting AndAlso value Then
+                Unlocked = True
+            Else
+                MyBase.Visible = value
+            End If
+        End Set
+    End Property
 
     Public Sub ConfigOptions()
         txtpassword.PasswordChar = If(HidePass, MaskChar, ChrW(0))
@@ -222,5 +227,273 @@ Public Class frmMain
             conn.Close()
             conn.Dispose()
         End Try
+    End Sub
+
+    Private Function SelectedEntry() As pwdclass
+        Return TryCast(tvwRoot.SelectedNode, pwdclass)
+    End Function
+
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+        Select Case e.Button.Tag
+            Case "newcat"
+                EditCategory(True)
+            Case "editcat"
+                EditCategory(False)
+            Case "newpass"
+                NewEntry(True)
+            Case "newsite"
+                NewEntry(False)
+            Case "edit"
+                If SelectedEntry() IsNot Nothing Then EditEntry(SelectedEntry())
+            Case "launch"
+                If SelectedEntry() IsNot Nothing Then Launch(SelectedEntry())
+            Case "wizard"
+                Dim wizard As New wizShortcut
+                wizard.mainform = Me
+                wizard.connectionstring = ConnectionString
+                wizard.Show()
+            Case "options"
+                Dim opts As New options
+                opts.mainform = Me
+                opts.Show()
+            Case "print"
+                Dim check As New frmLogin
+                check.formMain = Me
+                check.ConnectionString = ConnectionString
+                check.PrintExport = True
+                check.Show()
+            Case "import"
+                Dim import As New frmImport
+                import.mainform = Me
+                import.Show()
+            Case "about"
+                Dim about As New frmSplash
+                about.ShowAbout(Me)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Edit takes the selected category, or the category of the selected entry.
+    ''' </summary>
+    Public Function EditCategory(ByVal newMode As Boolean) As NewCat
+        Dim cat As TreeNode = tvwRoot.SelectedNode
+        If cat IsNot Nothing AndAlso cat.Parent IsNot Nothing Then cat = cat.Parent
+        If Not newMode AndAlso cat Is Nothing Then Return Nothing
+        Dim f As New NewCat
+        f.mainform = Me
+        f.NewMode = newMode
+        If Not newMode Then
+            f.OldCat = cat.Text
+            f.imageIndx = cat.ImageIndex
+        End If
+        f.Show()
+        Return f
+    End Function
+
+    Public Function NewEntry(ByVal password As Boolean) As Form
+        mode = "insert"
+        If password Then
+            Dim f As New frmNewPass
+            f.mainform = Me
+            f.NewMode = True
+            f.connectionstring = ConnectionString
+            f.GetCategories()
+            f.txticon.Text = "1"
+            f.Show()
+            Return f
+        End If
+        Dim w As New frmNewWebsite
+        w.mainform = Me
+        w.NewMode = True
+        w.connectionstring = ConnectionString
+        w.GetCategories()
+        w.txticon.Text = "1"
+        w.Show()
+        Return w
+    End Function
+
+    ''' <summary>
+    ''' The entry's Type decides the form: a website entry opens frmNewWebsite, any other
+    ''' frmNewPass.
+    ''' </summary>
+    Public Function EditEntry(ByVal entry As pwdclass) As Form
+        mode = "update"
+        If entry.Type = "website" Then
+            Dim w As New frmNewWebsite
+            w.mainform = Me
+            w.connectionstring = ConnectionString
+            w.GetCategories()
+            w.txtid.Text = entry.ID
+            w.txtDesc.Text = entry.desc
+            w.txtComments.Text = entry.DecryptValue(entry.f4)
+            w.txtURL.Text = entry.URL
+            w.txtTags.Text = entry.Tags
+            w.txticon.Text = entry.Icon
+            w.picicon.Image = ILicons.Images(entry.Icon)
+            w.lblUpdateDate.Text = entry.UpdateDate
+            w.PictureBoxThumbnail.Image = entry.ByteArrayToImage()
+            SelectCategory(w.cmbCategory, entry.CatId)
+            w.Show()
+            Return w
+        End If
+        Dim f As New frmNewPass
+        f.mainform = Me
+        f.connectionstring = ConnectionString
+        f.GetCategories()
+        f.txtid.Text = entry.ID
+        f.txtDesc.Text = entry.desc
+        f.txtUsername.Text = entry.DecryptValue(entry.f3)
+        f.txtpassword.Text = entry.DecryptPwd()
+        f.txtComments.Text = entry.DecryptValue(entry.f4)
+        f.txtURL.Text = entry.URL
+        f.txtTags.Text = entry.Tags
+        f.txticon.Text = entry.Icon
+        f.picicon.Image = ILicons.Images(entry.Icon)
+        f.lblUpdateDate.Text = entry.UpdateDate
+        f.PictureBoxThumbnail.Image = entry.ByteArrayToImage()
+        ' After the password, whose TextChanged ticks Auto Login.
+        f.CheckBoxAuto.Checked = entry.AutoLogin = 0
+        f.CheckBoxSendKeys.Checked = entry.AutoLogin = 1
+        SelectCategory(f.cmbCategory, entry.CatId)
+        f.Show()
+        Return f
+    End Function
+
+    Private Sub SelectCategory(ByVal list As ComboBox, ByVal catid As Integer)
+        For Each item As ListItem In list.Items
+            If item.ID = catid Then list.SelectedItem = item
+        Next
+    End Sub
+
+    Private Sub tvwRoot_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvwRoot.NodeMouseDoubleClick
+        If TypeOf e.Node Is pwdclass Then EditEntry(e.Node)
+    End Sub
+
+    Private Sub tvwRoot_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvwRoot.AfterSelect
+        Dim entry As pwdclass = SelectedEntry()
+        If entry Is Nothing Then Return
+        txtid.Text = entry.ID
+        txtDesc.Text = entry.desc
+        txtUsername.Text = entry.DecryptValue(entry.f3)
+        txtpassword.Text = entry.DecryptPwd()
+        txtcomments.Text = entry.DecryptValue(entry.f4)
+        linkURL.Text = entry.URL
+        lblUpdateDate.Text = entry.UpdateDate
+        RBLogin1.Checked = entry.AutoLogin = 0
+        RBLogin2.Checked = entry.AutoLogin = 1
+        CopyPassword(entry)
+    End Sub
+
+    Private Sub cmdHide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHide.Click
+        If txtpassword.PasswordChar = ChrW(0) Then
+            txtpassword.PasswordChar = MaskChar
+            cmdHide.Text = "Show"
+        Else
+            txtpassword.PasswordChar = ChrW(0)
+            cmdHide.Text = "Hide"
+        End If
+    End Sub
+
+    Private Sub CopyPassword(ByVal entry As pwdclass)
+        If Not CopyToClip Then Return
+        Clipboard.SetText(entry.DecryptPwd())
+        If ClearClipAfter2 Then
+            tmrClipboard.Stop()
+            tmrClipboard.Start()
+        End If
+    End Sub
+
+    Private Sub tmrClipboard_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrClipboard.Tick
+        tmrClipboard.Stop()
+        Clipboard.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' With Lock on minimize, minimizing hides the window until the master password is given
+    ''' again; Cancel ends the program.
+    ''' </summary>
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+        If Not LockonMin OrElse WindowState <> FormWindowState.Minimized OrElse LoginForm Is Nothing Then Return
+        MyBase.Visible = False
+        If Login() Then
+            WindowState = FormWindowState.Normal
+            MyBase.Visible = True
+        Else
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub linkURL_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkURL.LinkClicked
+        If SelectedEntry() IsNot Nothing Then Launch(SelectedEntry())
+    End Sub
+
+    ''' <summary>
+    ''' Opens the entry's page. Login mode 0 fills and submits the login (webpage.DocumentComplete);
+    ''' 1 plays the saved login sequence once the page has loaded; 2 opens the page only.
+    ''' </summary>
+    Public Function Launch(ByVal entry As pwdclass) As webpage
+        Dim page As New webpage
+        page.mainForm = Me
+        page.username = entry.DecryptValue(entry.f3)
+        page.password = entry.DecryptPwd()
+        page.URL = entry.URL
+        If entry.AutoLogin <> 0 Then
+            page.NavOnly = True
+            page.DocComplete = True
+        End If
+        WebPages.Add(page)
+        CopyPassword(entry)
+        page.Navigate(entry.URL)
+        If entry.AutoLogin = 1 Then
+            Dim sent As Boolean = False
+            AddHandler page.mIE.DocumentComplete, Sub(pDisp As Object, ByRef url As Object)
+                                                      If sent Then Return
+                                                      sent = True
+                                                      PlayLoginSequence(entry.ID, page)
+                                                  End Sub
+        End If
+        Return page
+    End Function
+
+    ''' <summary>
+    ''' Sends the entry's saved steps in order: {USERNAME} and {PASSWORD} become its values,
+    ''' {1 SECOND DELAY} waits a second, the others are SendKeys codes. With no saved steps,
+    ''' webpage.SendKeys sends them.
+    ''' </summary>
+    Public Sub PlayLoginSequence(ByVal id As Integer, ByVal page As webpage)
+        Dim steps As New List(Of String)
+        Dim conn As New OleDbConnection(ConnectionString)
+        conn.Open()
+        Dim cmd As New OleDbCommand("SELECT keystroke FROM loginseq WHERE pwd_id = ? ORDER BY seq", conn)
+        cmd.Parameters.AddWithValue("@pwd_id", id)
+        Dim reader As OleDbDataReader = cmd.ExecuteReader()
+        While reader.Read()
+            steps.Add(reader("keystroke").ToString)
+        End While
+        conn.Close()
+        conn.Dispose()
+        If steps.Count = 0 Then
+            page.SendKeys()
+            Return
+        End If
+        For Each keystroke As String In steps
+            Select Case keystroke
+                Case "{USERNAME}"
+                    System.Windows.Forms.SendKeys.SendWait(page.username)
+                Case "{PASSWORD}"
+                    System.Windows.Forms.SendKeys.SendWait(page.password)
+                Case "{1 SECOND DELAY}"
+                    System.Threading.Thread.Sleep(1000)
+                Case Else
+                    System.Windows.Forms.SendKeys.SendWait(keystroke)
+            End Select
+        Next
+    End Sub
+
+    Private Sub Timer2_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        Timer2.Enabled = False
+        For Each page As webpage In WebPages
+            If Not page.DocComplete Then page.DocuComplete()
+        Next
     End Sub
 End Class

@@ -260,9 +260,7 @@ Public Class pwdclass
 
             arrData = New Byte(EncryptedPWD.Length) {}
 
-            dys.Read(arrData, 0, arrData.Length)
-
-            strData = ByteConverter.GetString(arrData)
+            strData = ByteConverter.GetString(arrData, 0, dys.Read(arrData, 0, arrData.Length))
 
         Catch ex As Exception
 
@@ -299,9 +297,7 @@ Public Class pwdclass
 
             arrData = New Byte(TheValue.Length) {}
 
-            dys.Read(arrData, 0, arrData.Length)
-
-            strData = ByteConverter.GetString(arrData)
+            strData = ByteConverter.GetString(arrData, 0, dys.Read(arrData, 0, arrData.Length))
 
         Catch ex As Exception
 

@@ -1,0 +1,50 @@
+''' <summary>
+''' The start as frmMain's Load runs it: the licence check, the splash, the login.
+''' </summary>
+Public Class StartTests
+    <Fact>
+    Public Sub FirstStartBeginsTrialSavesMasterThenUnlocksOnlyWithIt()
+        Dim file As String = NewVault()
+        Dim main As New frmMain
+        main.ConnectionString = ConnectionFor(file)
+        Using driver As New Driver(Driver.LogIn("secret1", "secret1"), Driver.LogIn("wrong"),
+                                   Driver.Answer("master password verification"), Driver.LogIn("secret1"))
+            main.Show()
+            Assert.True(driver.Done)
+        End Using
+        Assert.True(main.RunProgram)
+        Assert.Equal(1L, Query(file, "SELECT count(*) FROM keys"))
+        Assert.Equal(1L, Query(file, "SELECT count(*) FROM pwds WHERE catid = 0"))
+        Assert.Equal(0, main.tvwRoot.Nodes.Count)
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CancelOnTheLoginEndsTheProgram()
+        Dim main As New frmMain
+        main.ConnectionString = ConnectionFor(NewVault())
+        Using driver As New Driver(Function(f As Form)
+                                       If Not TypeOf f Is frmLogin OrElse Not f.Enabled Then Return False
+                                       CType(f, frmLogin).cmdCancel.PerformClick()
+                                       Return True
+                                   End Function)
+            main.Show()
+        End Using
+        Assert.False(main.RunProgram)
+        Assert.False(main.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub SecondStartCountsTheTrialDaysLeftAcrossTheYearsEnd()
+        Dim main As New frmMain
+        Dim key As New frmKey
+        key.FormMain = main
+        key.ConnectionString = ConnectionFor(NewVault())
+        key.CheckKey()
+        Using driver As New Driver(Driver.Answer("days left"))
+            key.CheckKey()
+            Assert.Equal("You have 30 days left to try Password Vault", driver.Messages.Single())
+        End Using
+        Assert.True(main.RunProgram)
+    End Sub
+End Class

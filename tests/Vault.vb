@@ -1,0 +1,148 @@
+Imports System.IO
+Imports Mono.Data.Sqlite
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' A fresh vault file per test, made from the schema that ships beside the program.
+''' </summary>
+Public Module Vault
+    Public Function NewVault() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "pwdvault-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(folder, "db"))
+        Dim file As String = Path.Combine(folder, "db", "addbk.mdb")
+        Using conn As New SqliteConnection("Data Source=" & file)
+            conn.Open()
+            Using cmd As New SqliteCommand(IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "db", "schema.sql")), conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return file
+    End Function
+
+    Public Function ConnectionFor(ByVal file As String) As String
+        Return "Provider=Microsoft.Jet.OLEDB.4.0;User ID=Admin;Data Source=" & file.Replace("/", "\") & ";Mode=Share Deny None"
+    End Function
+
+    Public Function Query(ByVal file As String, ByVal sql As String) As Object
+        Using conn As New SqliteConnection("Data Source=" & file)
+            conn.Open()
+            Using cmd As New SqliteCommand(sql, conn)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' A main window on a new vault whose master password "secret1" is saved and unlocked through
+    ''' the login form, as the start leaves it.
+    ''' </summary>
+    Public Function UnlockedMain(Optional ByVal file As String = Nothing) As frmMain
+        If file Is Nothing Then file = NewVault()
+        Dim main As New frmMain
+        main.ConnectionString = ConnectionFor(file)
+        main.LoginForm = New frmLogin
+        main.LoginForm.formMain = main
+        main.LoginForm.ConnectionString = main.ConnectionString
+        main.LoginForm.txtPWD.Text = "secret1"
+        main.LoginForm.SaveMasterPwd()
+        main.LoadTreeView()
+        Return main
+    End Function
+
+    Public Function Entry(ByVal main As frmMain, ByVal desc As String) As pwdclass
+        For Each cat As TreeNode In main.tvwRoot.Nodes
+            For Each node As TreeNode In cat.Nodes
+                If node.Text = desc Then Return node
+            Next
+        Next
+        Return Nothing
+    End Function
+
+    Public Function MessageText(ByVal box As Form) As String
+        Return box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+    End Function
+
+    Public Function IsMessageBox(ByVal f As Form) As Boolean
+        Return f.GetType().Name = "MessageBoxForm"
+    End Function
+End Module
+
+''' <summary>
+''' Answers modal forms: each tick hands the visible open forms to the current step, which
+''' returns True once it has acted, and the next step takes over. Messages are recorded.
+''' </summary>
+Public Class Driver
+    Implements IDisposable
+
+    Private WithEvents Ticker As New System.Windows.Forms.Timer With {.Interval = 100}
+    Private ReadOnly Invoker As New Control
+    Private ReadOnly Steps As New List(Of Func(Of Form, Boolean))
+    Private Index As Integer
+    Public ReadOnly Messages As New List(Of String)
+
+    Public Sub New(ByVal ParamArray actions As Func(Of Form, Boolean)())
+        For Each action As Func(Of Form, Boolean) In actions
+            Steps.Add(action)
+        Next
+        Invoker.CreateControl()
+        Ticker.Start()
+    End Sub
+
+    Public ReadOnly Property Done() As Boolean
+        Get
+            Return Index = Steps.Count
+        End Get
+    End Property
+
+    ' A step runs outside the tick, so that a modal form it opens still gets ticks.
+    Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
+        Ticker.Stop()
+        Invoker.BeginInvoke(New MethodInvoker(AddressOf RunStep))
+    End Sub
+
+    Private Sub RunStep()
+        Ticker.Start()
+        Dim open As New List(Of Form)
+        For Each f As Form In Application.OpenForms
+            open.Add(f)
+        Next
+        For Each f As Form In open
+            If Not f.Visible Then Continue For
+            If IsMessageBox(f) AndAlso Not Messages.Contains(MessageText(f)) Then Messages.Add(MessageText(f))
+            If Index >= Steps.Count Then Return
+            ' The next step is current while this one acts, as its action may open a modal form.
+            Index += 1
+            If Steps(Index - 1)(f) Then Return
+            Index -= 1
+        Next
+    End Sub
+
+    ''' <summary>Closes a message box whose text holds the given words, answering OK.</summary>
+    Public Shared Function Answer(ByVal words As String, Optional ByVal result As DialogResult = DialogResult.OK) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If Not IsMessageBox(f) OrElse Not MessageText(f).Contains(words) Then Return False
+                   f.DialogResult = result
+                   f.Close()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Types into the login once it is usable and presses OK.</summary>
+    Public Shared Function LogIn(ByVal pwd As String, Optional ByVal again As String = Nothing) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   Dim form As frmLogin = TryCast(f, frmLogin)
+                   If form Is Nothing OrElse Not form.Enabled OrElse form.txtPWD.Text <> "" Then Return False
+                   form.txtPWD.Text = pwd
+                   If again IsNot Nothing Then form.txtReEnter.Text = again
+                   form.cmdOK.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ticker.Stop()
+        Ticker.Dispose()
+        Invoker.Dispose()
+    End Sub
+End Class
