@@ -23,8 +23,13 @@ Public Class frmMain
     Private MaskChar As Char
     Private WebPages As New collectWebPages
 
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
         MaskChar = txtpassword.PasswordChar
+    End Sub
+
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim key As New frmKey
         key.FormMain = Me
         key.ConnectionString = ConnectionString

@@ -293,7 +293,7 @@ Public Class frmNewPass
     Private Sub btnDefaultImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefaultImage.Click
         Try
             Dim appDirectory As String = System.AppDomain.CurrentDomain.BaseDirectory
-            Dim defaultimagepath As String = appDirectory & "docs/theworld.png"
+            Dim defaultimagepath As String = appDirectory & "/docs/theworld.png"
             ' The image comes from the docs folder under the application base directory. Any
             ' failure while loading it is reported as not found.
             PictureBoxThumbnail.Image = Image.FromFile(defaultimagepath)

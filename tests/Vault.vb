@@ -146,3 +146,29 @@ Public Class Driver
         Invoker.Dispose()
     End Sub
 End Class
+
+Public Module Forms
+    Public Function Open(Of T As Form)() As T
+        For Each f As Form In Application.OpenForms
+            If TypeOf f Is T AndAlso f.Visible Then Return CType(f, T)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A user's click or double-click (OnClick, OnDoubleClick) on a control, shown or not.</summary>
+    Public Sub Raise(ByVal target As Control, ByVal handler As String)
+        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>A user's click on an entry in the tree.</summary>
+    Public Sub Pick(ByVal main As frmMain, ByVal desc As String)
+        main.tvwRoot.SelectedNode = Entry(main, desc)
+        GetType(TreeView).GetMethod("OnAfterSelect", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.tvwRoot, {New TreeViewEventArgs(main.tvwRoot.SelectedNode)})
+    End Sub
+
+    Public Sub Choose(ByVal list As ComboBox, ByVal title As String)
+        For Each item As Object In list.Items
+            If item.ToString = title Then list.SelectedItem = item
+        Next
+    End Sub
+End Module
