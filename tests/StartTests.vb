@@ -7,7 +7,7 @@ Public Class StartTests
         Dim file As String = NewVault()
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(file)
-        Using driver As New Driver(Driver.LogIn("secret1", "secret1"), Driver.LogIn("wrong"),
+        Using driver As New Driver(Driver.Splash(), Driver.LogIn("secret1", "secret1"), Driver.LogIn("wrong"),
                                    Driver.Answer("master password verification"), Driver.LogIn("secret1"))
             main.Show()
             Assert.True(driver.Done)
@@ -23,8 +23,8 @@ Public Class StartTests
     Public Sub CancelOnTheLoginEndsTheProgram()
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(NewVault())
-        Using driver As New Driver(Function(f As Form)
-                                       If Not TypeOf f Is frmLogin OrElse Not f.Enabled Then Return False
+        Using driver As New Driver(Driver.Splash(), Function(f As Form)
+                                       If Not TypeOf f Is frmLogin OrElse Not f.Enabled OrElse Open(Of frmSplash)() IsNot Nothing Then Return False
                                        CType(f, frmLogin).cmdCancel.PerformClick()
                                        Return True
                                    End Function)

@@ -128,11 +128,16 @@ Public Class Driver
                End Function
     End Function
 
+    ''' <summary>Waits for the splash over the login.</summary>
+    Public Shared Function Splash() As Func(Of Form, Boolean)
+        Return Function(f As Form) TypeOf f Is frmSplash
+    End Function
+
     ''' <summary>Types into the login once it is usable and presses OK.</summary>
     Public Shared Function LogIn(ByVal pwd As String, Optional ByVal again As String = Nothing) As Func(Of Form, Boolean)
         Return Function(f As Form)
                    Dim form As frmLogin = TryCast(f, frmLogin)
-                   If form Is Nothing OrElse Not form.Enabled OrElse form.txtPWD.Text <> "" Then Return False
+                   If form Is Nothing OrElse Not form.Enabled OrElse form.txtPWD.Text <> "" OrElse Open(Of frmSplash)() IsNot Nothing Then Return False
                    form.txtPWD.Text = pwd
                    If again IsNot Nothing Then form.txtReEnter.Text = again
                    form.cmdOK.PerformClick()
@@ -171,4 +176,21 @@ Public Module Forms
             If item.ToString = title Then list.SelectedItem = item
         Next
     End Sub
+End Module
+
+Public Module Commands
+    ''' <summary>A click on one of the main window's toolbar buttons.</summary>
+    Public Sub Command(ByVal main As frmMain, ByVal button As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.ToolBar1, {New ToolBarButtonClickEventArgs(button)})
+    End Sub
+
+    ''' <summary>The program's start on a new vault, up to the unlocked main window.</summary>
+    Public Function Started(ByVal file As String) As frmMain
+        Dim main As New frmMain
+        main.ConnectionString = ConnectionFor(file)
+        Using driver As New Driver(Driver.Splash(), Driver.LogIn("secret1", "secret1"), Driver.LogIn("secret1"))
+            main.Show()
+        End Using
+        Return main
+    End Function
 End Module
