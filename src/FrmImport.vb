@@ -418,6 +418,8 @@ Public Class frmImport
                     End If
                 End If
             Next
+            ' An empty tree has nothing to match either.
+            If theReturn.theAction = "" Then theReturn.theAction = "insert"
             Return theReturn
         Catch ex As Exception
 

@@ -44,7 +44,9 @@ Namespace Global.System.Data.OleDb
                     Sqlite = New SqliteConnection("Data Source=:memory:")
                     Sqlite.Open()
                     For Each csvFile As String In Directory.GetFiles(source)
-                        LoadTextTable(Path.GetFileName(csvFile), File.ReadAllLines(csvFile))
+                        If Regex.IsMatch(csvFile, "\.(csv|txt|tab|asc)$", RegexOptions.IgnoreCase) Then
+                            LoadTextTable(Path.GetFileName(csvFile), File.ReadAllLines(csvFile))
+                        End If
                     Next
                 Else
                     Sqlite = New SqliteConnection("Data Source=" & source & ";FailIfMissing=True")

@@ -73,7 +73,7 @@ Public Class OptionsTests
         ' Minimizing needs a window manager.
         Dim manager As Process = Process.Start("openbox")
         Threading.Thread.Sleep(1500)
-        Using driver As New Driver(Driver.LogIn("wrong"), Driver.Answer("master password verification"), Driver.LogIn("secret1"))
+        Using driver As New Driver(Driver.LogIn("wrong"), Driver.Refused(), Driver.LogIn("secret1"))
             main.WindowState = FormWindowState.Minimized
             Dim until As Date = Now.AddSeconds(10)
             While Not driver.Done AndAlso Now < until
@@ -94,13 +94,14 @@ Public Class OptionsTests
     <Fact>
     Public Sub AnExpiredTrialShowsItsMessageRefusesAMadeUpKeyAndCancelEnds()
         Dim main As New frmMain
+        main.ConnectionString = ConnectionFor(NewVault())
         Dim key As New frmKey
         key.FormMain = main
-        key.ConnectionString = ConnectionFor(NewVault())
+        key.ConnectionString = main.ConnectionString
         key.CheckKey()
         ' The trial row that CheckKey began, dated 31 days back with frmKey's own key and encryption.
         Dim secret As String = GetType(frmKey).GetField("SecurityStr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(key)
-        Dim file As String = key.ConnectionString.Split(";"c)(2).Substring(12).Replace("\", "/")
+        Dim file As String = FileOf(main)
         Dim iv As Byte() = Query(file, "SELECT f2 FROM keys")
         Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file)
             conn.Open()

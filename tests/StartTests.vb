@@ -7,8 +7,7 @@ Public Class StartTests
         Dim file As String = NewVault()
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(file)
-        Using driver As New Driver(Driver.Splash(), Driver.LogIn("secret1", "secret1"), Driver.LogIn("wrong"),
-                                   Driver.Answer("master password verification"), Driver.LogIn("secret1"))
+        Using driver As New Driver(Driver.Splash(), Driver.LogIn("secret1", "secret1"), Driver.LogIn("wrong"), Driver.Refused(), Driver.LogIn("secret1"))
             main.Show()
             Assert.True(driver.Done)
         End Using

@@ -24,6 +24,10 @@ Public Module Vault
         Return "Provider=Microsoft.Jet.OLEDB.4.0;User ID=Admin;Data Source=" & file.Replace("/", "\") & ";Mode=Share Deny None"
     End Function
 
+    Public Function FileOf(ByVal main As frmMain) As String
+        Return main.ConnectionString.Split(";"c)(2).Substring(12).Replace("\", "/")
+    End Function
+
     Public Function Query(ByVal file As String, ByVal sql As String) As Object
         Using conn As New SqliteConnection("Data Source=" & file)
             conn.Open()
@@ -37,14 +41,14 @@ Public Module Vault
     ''' A main window on a new vault whose master password "secret1" is saved and unlocked through
     ''' the login form, as the start leaves it.
     ''' </summary>
-    Public Function UnlockedMain(Optional ByVal file As String = Nothing) As frmMain
+    Public Function UnlockedMain(Optional ByVal file As String = Nothing, Optional ByVal master As String = "secret1") As frmMain
         If file Is Nothing Then file = NewVault()
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(file)
         main.LoginForm = New frmLogin
         main.LoginForm.formMain = main
         main.LoginForm.ConnectionString = main.ConnectionString
-        main.LoginForm.txtPWD.Text = "secret1"
+        main.LoginForm.txtPWD.Text = master
         main.LoginForm.SaveMasterPwd()
         main.LoadTreeView()
         Return main
@@ -128,6 +132,18 @@ Public Class Driver
                End Function
     End Function
 
+    ''' <summary>
+    ''' A wrong master password is refused: the login is cleared, after the verification message
+    ''' that the login shows when decrypting with the wrong key fails (it may decrypt to other text).
+    ''' </summary>
+    Public Shared Function Refused() As Func(Of Form, Boolean)
+        Dim answer As Func(Of Form, Boolean) = Driver.Answer("master password verification")
+        Return Function(f As Form)
+                   If answer(f) Then Return True
+                   Return TypeOf f Is frmLogin AndAlso CType(f, frmLogin).txtPWD.Text = "" AndAlso Not Application.OpenForms.Cast(Of Form).Any(AddressOf IsMessageBox)
+               End Function
+    End Function
+
     ''' <summary>Waits for the splash over the login.</summary>
     Public Shared Function Splash() As Func(Of Form, Boolean)
         Return Function(f As Form) TypeOf f Is frmSplash
@@ -161,9 +177,18 @@ Public Module Forms
     End Function
 
     ''' <summary>A user's click or double-click (OnClick, OnDoubleClick) on a control, shown or not.</summary>
-    Public Sub Raise(ByVal target As Control, ByVal handler As String)
-        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    Public Sub Raise(ByVal target As Control, ByVal handler As String, Optional ByVal args As EventArgs = Nothing)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {If(args, EventArgs.Empty)})
     End Sub
+
+    Public Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Dim found As New List(Of Control)
+        For Each child As Control In parent.Controls
+            found.Add(child)
+            found.AddRange(AllControls(child))
+        Next
+        Return found
+    End Function
 
     ''' <summary>A user's click on an entry in the tree.</summary>
     Public Sub Pick(ByVal main As frmMain, ByVal desc As String)
@@ -185,10 +210,12 @@ Public Module Commands
     End Sub
 
     ''' <summary>The program's start on a new vault, up to the unlocked main window.</summary>
-    Public Function Started(ByVal file As String) As frmMain
+    Public Function Started(ByVal file As String, Optional ByVal newMaster As Boolean = True) As frmMain
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(file)
-        Using driver As New Driver(Driver.Splash(), Driver.LogIn("secret1", "secret1"), Driver.LogIn("secret1"))
+        Dim steps As New List(Of Func(Of Form, Boolean)) From {Driver.Splash(), Driver.LogIn("secret1", "secret1"), Driver.LogIn("secret1")}
+        If Not newMaster Then steps.RemoveAt(1)
+        Using driver As New Driver(steps.ToArray())
             main.Show()
         End Using
         Return main
