@@ -71,8 +71,7 @@ Public Class OptionsTests
         Dim main As frmMain = Started(NewVault())
         main.LockonMin = True
         ' Minimizing needs a window manager.
-        Dim manager As Process = Process.Start("openbox")
-        Threading.Thread.Sleep(1500)
+        Dim manager As Process = WindowManager()
         Using driver As New Driver(Driver.LogIn("wrong"), Driver.Refused(), Driver.LogIn("secret1"))
             main.WindowState = FormWindowState.Minimized
             Dim until As Date = Now.AddSeconds(10)

@@ -209,6 +209,13 @@ Public Module Commands
         GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.ToolBar1, {New ToolBarButtonClickEventArgs(button)})
     End Sub
 
+    ''' <summary>openbox on the test's display, for what needs a window manager; Kill it after.</summary>
+    Public Function WindowManager() As Process
+        Dim manager As Process = Process.Start("openbox")
+        Threading.Thread.Sleep(1500)
+        Return manager
+    End Function
+
     ''' <summary>The program's start on a new vault, up to the unlocked main window.</summary>
     Public Function Started(ByVal file As String, Optional ByVal newMaster As Boolean = True) As frmMain
         Dim main As New frmMain

@@ -1,0 +1,147 @@
+Imports System.IO
+
+''' <summary>
+''' Launching an entry with its login, the shortcut wizard, thumbnails and ScanWindows, on local
+''' pages in the browser stand-in.
+''' </summary>
+Public Class BrowserTests
+    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(Folder)
+        PageAt("login.html", "<html><head><title>Sign in</title></head><body><form action=""done.html"">" &
+             "<input type=""text"" name=""search""><p>User</p><input type=""text"" name=""user"">" &
+             "<input type=""password"" name=""pass""><input type=""submit"" value=""Go""></form></body></html>")
+        PageAt("nopass.html", "<html><head><title>News</title></head><body><form action=""done.html""><input type=""text"" name=""q""><input type=""submit""></form></body></html>")
+        PageAt("done.html", "<html><head><title>Welcome</title></head><body>in</body></html>")
+    End Sub
+
+    Private Function PageAt(ByVal name As String, Optional ByVal html As String = Nothing) As String
+        Dim file As String = Path.Combine(Folder, name)
+        If html IsNot Nothing Then IO.File.WriteAllText(file, html)
+        Return New Uri(file).AbsoluteUri
+    End Function
+
+    Private Function WithEntry(ByVal url As String, ByVal loginMode As Integer) As frmMain
+        Dim main As frmMain = UnlockedMain()
+        main.NewCat("Web", 41, "", True)
+        main.LoadTreeView()
+        main.mode = "insert"
+        main.SavePasswordRJ("Site", "bob", "p4ss", CInt(main.tvwRoot.Nodes(0).Name), url, "", loginMode, 1, 0, "", Nothing)
+        main.LoadTreeView()
+        Return main
+    End Function
+
+    Private Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10)
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not condition() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub AutoLoginSubmitsTheTextFieldBeforeThePasswordAndStopsTheTimer()
+        Dim main As frmMain = WithEntry(PageAt("login.html"), 0)
+        Dim page As webpage = main.Launch(Entry(main, "Site"))
+        WaitFor(Function() page.mIE.Document IsNot Nothing AndAlso page.mIE.Document.url.Contains("done.html"))
+        Assert.Equal(PageAt("done.html") & "?search=&user=bob&pass=p4ss", page.mIE.Document.url)
+        WaitFor(Function() Not main.Timer2.Enabled, 3)
+        Assert.False(main.Timer2.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub APageWithoutPasswordFieldSendsNothingAndIsGivenUp()
+        Dim main As frmMain = WithEntry(PageAt("nopass.html"), 0)
+        Dim page As webpage = main.Launch(Entry(main, "Site"))
+        WaitFor(Function() page.DocComplete)
+        Assert.True(page.DocComplete)
+        Assert.Equal(PageAt("nopass.html"), page.mIE.Document.url)
+        WaitFor(Function() Not main.Timer2.Enabled, 3)
+        Assert.False(main.Timer2.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub SendKeysTypesTheSavedSequenceIntoTheFocusedField()
+        Dim main As frmMain = WithEntry(PageAt("done.html"), 1)
+        Dim seq As New frmLoginSeq
+        seq.ConnectionString = main.ConnectionString
+        Dim id As Integer = Entry(main, "Site").ID
+        seq.SaveSeq(id, "{USERNAME}", 1)
+        seq.SaveSeq(id, "{TAB}", 2)
+        seq.SaveSeq(id, "{PASSWORD}", 3)
+        ' Keys go to the active window, which needs a window manager.
+        Dim manager As Process = WindowManager()
+        Dim target As New Form
+        Dim field As New TextBox With {.Multiline = True, .AcceptsTab = True}
+        target.Controls.Add(field)
+        target.Show()
+        target.Activate()
+        field.Focus()
+        main.Launch(Entry(main, "Site"))
+        WaitFor(Function() field.Text.EndsWith("p4ss"))
+        Assert.Equal("bob" & vbTab & "p4ss", field.Text)
+        target.Close()
+        manager.Kill()
+    End Sub
+
+    <Fact>
+    Public Sub TheWizardSavesAnOpenPageAsAWebsiteEntryTitledAfterIt()
+        Environment.SetEnvironmentVariable("PWDVAULT_OPEN_PAGES", Path.Combine(Folder, "login.html") & ";" & PageAt("done.html"))
+        Dim main As frmMain = Started(NewVault())
+        main.NewCat("Web", 41, "", True)
+        Command(main, main.btnWizard)
+        Dim wizard As wizShortcut = Open(Of wizShortcut)()
+        Assert.False(main.Visible)
+        Assert.Contains(PageAt("login.html"), wizard.lstBoxIEs.Items.Cast(Of String))
+        Assert.Contains(PageAt("done.html"), wizard.lstBoxIEs.Items.Cast(Of String))
+        wizard.lstBoxIEs.SelectedItem = PageAt("done.html")
+        wizard.btnNext.PerformClick()
+        wizard.btnNext.PerformClick()
+        Assert.Equal("Welcome", wizard.txtDesc.Text)
+        Using driver As New Driver(Driver.Answer("Please select a category"))
+            wizard.btnNext.PerformClick()
+            Assert.True(driver.Done)
+        End Using
+        Assert.True(wizard.Visible)
+        Choose(wizard.cmbCategory, "Web")
+        wizard.btnNext.PerformClick()
+        Assert.False(wizard.Visible)
+        Assert.True(main.Visible)
+        Dim saved As pwdclass = Entry(main, "Welcome")
+        Assert.Equal({"website", PageAt("done.html")}, {saved.Type, saved.URL})
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub GetThumbnailShowsAPictureOfThePage()
+        Dim main As frmMain = UnlockedMain()
+        Dim f As frmNewPass = main.NewEntry(True)
+        f.txtURL.Text = PageAt("login.html")
+        f.btnGetThumb.PerformClick()
+        Dim picture As Bitmap = f.PictureBoxThumbnail.Image
+        Assert.Equal(New Size(133, 100), picture.Size)
+        Dim colours As New HashSet(Of Integer)
+        For x As Integer = 0 To 132 Step 3
+            For y As Integer = 0 To 99 Step 3
+                colours.Add(picture.GetPixel(x, y).ToArgb())
+            Next
+        Next
+        Assert.True(colours.Count > 1)
+    End Sub
+
+    <Fact>
+    Public Sub ScanWindowsFillsAndSubmitsTheLoginOnAnOpenPage()
+        Dim opener As New webpage
+        opener.mainForm = UnlockedMain()
+        opener.NavOnly = True
+        opener.Navigate(PageAt("login.html"))
+        WaitFor(Function() opener.mIE.Document IsNot Nothing)
+        Dim page As New webpage
+        page.username = "carol"
+        page.password = "s3cret"
+        page.ScanWindows(PageAt("login.html"))
+        WaitFor(Function() opener.mIE.Document.url.Contains("done.html"))
+        Assert.Equal(PageAt("done.html") & "?search=&user=carol&pass=s3cret", opener.mIE.Document.url)
+    End Sub
+End Class
