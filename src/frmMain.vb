@@ -43,6 +43,8 @@ Public Class frmMain
             Me.Close()
             Return
         End If
+        ' Mono leaves a form disabled by the modal forms shown while it loads.
+        Me.Enabled = True
         Dim opts As New options
         opts.mainform = Me
         opts.GetOptions()

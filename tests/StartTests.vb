@@ -12,6 +12,7 @@ Public Class StartTests
             Assert.True(driver.Done)
         End Using
         Assert.True(main.RunProgram)
+        Assert.True(main.Visible AndAlso main.Enabled)
         Assert.Equal(1L, Query(file, "SELECT count(*) FROM keys"))
         Assert.Equal(1L, Query(file, "SELECT count(*) FROM pwds WHERE catid = 0"))
         Assert.Equal(0, main.tvwRoot.Nodes.Count)
