@@ -82,6 +82,10 @@ Public Class frmMain
         Return Unlocked
     End Function
 
+    ''' <summary>
+    ''' While the login is open, the login's Visible = True marks the vault unlocked; the window shows
+    ''' once the start (or the lock) is over.
+    ''' </summary>
     Public Shadows Property Visible() As Boolean
         Get
             Return MyBase.Visible
