@@ -41,7 +41,8 @@ Public Class frmLogin
     End Property
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        formMain.RunProgram = False
+        ' Cancelling the Print/Export check leaves the program running.
+        If Not PrintExport Then formMain.RunProgram = False
         Me.Close()
 
     End Sub

@@ -43,8 +43,6 @@ Public Class frmMain
             Me.Close()
             Return
         End If
-        ' Mono leaves a form disabled by the modal forms shown while it loads.
-        Me.Enabled = True
         Dim opts As New options
         opts.mainform = Me
         opts.GetOptions()
@@ -76,6 +74,8 @@ Public Class frmMain
             Starting = True
             LoginForm.ShowDialog()
             Starting = False
+            ' Mono leaves this form disabled after the login's ShowDialog, and never closes a disabled form.
+            Me.Enabled = True
             If Not RunProgram Then Return False
             ' A login that saved a new master password holds its key: ask for that password.
         Loop Until Unlocked OrElse Array.TrueForAll(LoginForm.abyteKEY, Function(b) b = 0)

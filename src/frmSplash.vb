@@ -24,8 +24,13 @@ Public Class frmSplash
 
     Private Sub tmrSplash_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrSplash.Tick
         tmrSplash.Enabled = False
-        If m_MainProgramReady Then m_MainForm.Enabled = True
-        Call Me.Close()
+        ' Dispose, as Close does nothing while the login shows modally (Mono with a window manager).
+        Call Me.Dispose()
+        If m_MainProgramReady Then
+            m_MainForm.Enabled = True
+            ' The login was activated while disabled: its password field takes the keyboard now.
+            m_MainForm.txtPWD.Focus()
+        End If
     End Sub
 
     Public Sub MainProgramIsReady()

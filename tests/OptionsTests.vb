@@ -66,28 +66,55 @@ Public Class OptionsTests
         Assert.False(Clipboard.ContainsText())
     End Sub
 
-    <Fact>
-    Public Sub LockOnMinimizeAsksForTheMasterPasswordAgain()
-        Dim main As frmMain = Started(NewVault())
+    ''' <summary>Minimizes with Lock on minimize; the driver's steps answer the login.</summary>
+    Private Sub Minimize(ByVal main As frmMain, ByVal ParamArray steps As Func(Of Form, Boolean)())
         main.LockonMin = True
-        ' Minimizing needs a window manager.
-        Dim manager As Process = WindowManager()
-        Using driver As New Driver(Driver.LogIn("wrong"), Driver.Refused(), Driver.LogIn("secret1"))
+        Using driver As New Driver(steps)
             main.WindowState = FormWindowState.Minimized
-            Dim until As Date = Now.AddSeconds(10)
-            While Not driver.Done AndAlso Now < until
+            Dim until As Date = Now.AddSeconds(15)
+            While (Not driver.Done OrElse (main.WindowState <> FormWindowState.Normal AndAlso Not main.IsDisposed)) AndAlso Now < until
                 Application.DoEvents()
             End While
             Assert.True(driver.Done)
         End Using
-        Dim restored As Date = Now.AddSeconds(5)
-        While main.WindowState <> FormWindowState.Normal AndAlso Now < restored
-            Application.DoEvents()
-        End While
-        Assert.True(main.Visible)
-        Assert.Equal(FormWindowState.Normal, main.WindowState)
-        manager.Kill()
-        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LockOnMinimizeAsksForTheMasterPasswordAgainAndCancelEnds()
+        ' Minimizing needs a window manager, as a desktop has; the start runs under it too.
+        Dim manager As Process = WindowManager()
+        Try
+            Dim main As frmMain = Started(NewVault())
+            Minimize(main, Driver.Keys("wrong", "{Return}"), Driver.Refused(), Driver.Keys("secret1", "{Return}"))
+            Assert.True(main.Visible AndAlso main.Enabled)
+            Assert.Equal(FormWindowState.Normal, main.WindowState)
+            Minimize(main, Driver.Cancel())
+            Assert.True(main.IsDisposed)
+        Finally
+            manager.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACancelledPrintExportCheckLeavesTheNextUnlockWorking()
+        Dim manager As Process = WindowManager()
+        Try
+            Dim main As frmMain = Started(NewVault())
+            Using driver As New Driver(Driver.Cancel())
+                Command(main, main.btnPrint)
+                Dim until As Date = Now.AddSeconds(10)
+                While Not driver.Done AndAlso Now < until
+                    Application.DoEvents()
+                End While
+                Assert.True(driver.Done)
+            End Using
+            Minimize(main, Driver.Keys("secret1", "{Return}"))
+            Assert.True(main.Visible AndAlso main.Enabled)
+            Assert.Equal(FormWindowState.Normal, main.WindowState)
+            main.Close()
+        Finally
+            manager.Kill()
+        End Try
     End Sub
 
     <Fact>

@@ -7,10 +7,16 @@ Public Class StartTests
         Dim file As String = NewVault()
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(file)
-        Using driver As New Driver(Driver.Splash(), Driver.LogIn("secret1", "secret1"), Driver.LogIn("wrong"), Driver.Refused(), Driver.LogIn("secret1"))
-            main.Show()
-            Assert.True(driver.Done)
-        End Using
+        ' On a desktop, with a window manager: the splash goes, and the login has the keyboard.
+        Dim manager As Process = WindowManager()
+        Try
+            Using driver As New Driver(Driver.Splash(), Driver.Keys("secret1", "{Tab}", "secret1", "{Return}"), Driver.Keys("wrong", "{Return}"), Driver.Refused(), Driver.Keys("secret1", "{Return}"))
+                main.Show()
+                Assert.True(driver.Done)
+            End Using
+        Finally
+            manager.Kill()
+        End Try
         Assert.True(main.RunProgram)
         Assert.True(main.Visible AndAlso main.Enabled)
         Assert.Equal(1L, Query(file, "SELECT count(*) FROM keys"))
@@ -23,11 +29,7 @@ Public Class StartTests
     Public Sub CancelOnTheLoginEndsTheProgram()
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(NewVault())
-        Using driver As New Driver(Driver.Splash(), Function(f As Form)
-                                       If Not TypeOf f Is frmLogin OrElse Not f.Enabled OrElse Open(Of frmSplash)() IsNot Nothing Then Return False
-                                       CType(f, frmLogin).cmdCancel.PerformClick()
-                                       Return True
-                                   End Function)
+        Using driver As New Driver(Driver.Splash(), Driver.Cancel())
             main.Show()
         End Using
         Assert.False(main.RunProgram)

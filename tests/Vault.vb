@@ -84,6 +84,10 @@ Public Class Driver
     Private ReadOnly Steps As New List(Of Func(Of Form, Boolean))
     Private Index As Integer
     Public ReadOnly Messages As New List(Of String)
+    ' A step that waits for what never comes fails its test instead of hanging it: after a minute an
+    ' open login is cancelled.
+    Private ReadOnly GiveUp As Date = Now.AddMinutes(1)
+    Private Shared RestUntil As Date
 
     Public Sub New(ByVal ParamArray actions As Func(Of Form, Boolean)())
         For Each action As Func(Of Form, Boolean) In actions
@@ -107,6 +111,8 @@ Public Class Driver
 
     Private Sub RunStep()
         Ticker.Start()
+        If Now < RestUntil Then Return
+        If Now > GiveUp AndAlso Forms.Open(Of frmLogin)() IsNot Nothing Then Forms.Open(Of frmLogin)().cmdCancel.PerformClick()
         Dim open As New List(Of Form)
         For Each f As Form In Application.OpenForms
             open.Add(f)
@@ -144,6 +150,15 @@ Public Class Driver
                End Function
     End Function
 
+    ''' <summary>Cancel on the login once it is usable.</summary>
+    Public Shared Function Cancel() As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If Not TypeOf f Is frmLogin OrElse Not f.Enabled OrElse Open(Of frmSplash)() IsNot Nothing Then Return False
+                   CType(f, frmLogin).cmdCancel.PerformClick()
+                   Return True
+               End Function
+    End Function
+
     ''' <summary>Waits for the splash over the login.</summary>
     Public Shared Function Splash() As Func(Of Form, Boolean)
         Return Function(f As Form) TypeOf f Is frmSplash
@@ -157,6 +172,25 @@ Public Class Driver
                    form.txtPWD.Text = pwd
                    If again IsNot Nothing Then form.txtReEnter.Text = again
                    form.cmdOK.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' Types through the display, as a user does, once the login is usable: each piece is text, or
+    ''' a key in braces ({Tab}, {Return}). The keys go where the keyboard is; the steps rest while
+    ''' they arrive.
+    ''' </summary>
+    Public Shared Function Keys(ByVal ParamArray typed As String()) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   Dim form As frmLogin = TryCast(f, frmLogin)
+                   If form Is Nothing OrElse Not form.Enabled OrElse form.txtPWD.Text <> "" OrElse Open(Of frmSplash)() IsNot Nothing Then Return False
+                   Dim commands As New List(Of String)
+                   For Each piece As String In typed
+                       commands.Add(If(piece.StartsWith("{"), "xdotool key " & piece.Trim("{"c, "}"c), "xdotool type " & piece))
+                   Next
+                   Process.Start("sh", "-c """ & String.Join("; ", commands) & """")
+                   RestUntil = Now.AddSeconds(2)
                    Return True
                End Function
     End Function
