@@ -91,7 +91,6 @@ Partial Class frmMain
         'ToolBar1
         '
         Me.ToolBar1.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.btnNewCat, Me.btnEditCat, Me.btnNewPass, Me.btnNewSite, Me.btnEdit, Me.btnLaunch, Me.btnWizard, Me.btnOptions, Me.btnPrint, Me.btnImport, Me.btnAbout})
-        Me.ToolBar1.ButtonSize = New System.Drawing.Size(56, 26)
         Me.ToolBar1.Location = New System.Drawing.Point(0, 0)
         Me.ToolBar1.Name = "ToolBar1"
         Me.ToolBar1.ShowToolTips = True

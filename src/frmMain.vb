@@ -487,18 +487,22 @@ Public Class frmMain
             page.SendKeys()
             Return
         End If
-        For Each keystroke As String In steps
-            Select Case keystroke
-                Case "{USERNAME}"
-                    System.Windows.Forms.SendKeys.SendWait(page.username)
-                Case "{PASSWORD}"
-                    System.Windows.Forms.SendKeys.SendWait(page.password)
-                Case "{1 SECOND DELAY}"
-                    System.Threading.Thread.Sleep(1000)
-                Case Else
-                    System.Windows.Forms.SendKeys.SendWait(keystroke)
-            End Select
-        Next
+        Try
+            For Each keystroke As String In steps
+                Select Case keystroke
+                    Case "{USERNAME}"
+                        System.Windows.Forms.SendKeys.SendWait(page.username)
+                    Case "{PASSWORD}"
+                        System.Windows.Forms.SendKeys.SendWait(page.password)
+                    Case "{1 SECOND DELAY}"
+                        System.Threading.Thread.Sleep(1000)
+                    Case Else
+                        System.Windows.Forms.SendKeys.SendWait(keystroke)
+                End Select
+            Next
+        Catch ex As Exception
+            MsgBox("Error encountered - " & ex.ToString)
+        End Try
     End Sub
 
     Private Sub Timer2_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer2.Tick

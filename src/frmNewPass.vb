@@ -186,6 +186,7 @@ Public Class frmNewPass
             MsgBox("Please select a category", MsgBoxStyle.Information)
             cmbCategory.Select()
             cmbCategory.Text = ""
+            Exit Sub
         Else
             Cursor = Cursors.WaitCursor
             Try

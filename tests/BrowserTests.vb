@@ -86,6 +86,22 @@ Public Class BrowserTests
     End Sub
 
     <Fact>
+    Public Sub AValueThatSendKeysRefusesShowsTheErrorAndTheProgramGoesOn()
+        Dim main As frmMain = WithEntry(PageAt("done.html"), 1)
+        ' The brace first: Mono's SendKeys keeps what it parsed before a fault, for the next send.
+        main.SavePasswordRJ("Braced", "bob", "{Pass", CInt(main.tvwRoot.Nodes(0).Name), PageAt("done.html"), "", 1, 1, 0, "", Nothing)
+        main.LoadTreeView()
+        Dim seq As New frmLoginSeq
+        seq.ConnectionString = main.ConnectionString
+        seq.SaveSeq(Entry(main, "Braced").ID, "{PASSWORD}", 1)
+        Using driver As New Driver(Driver.Answer("SendKeys string"))
+            main.Launch(Entry(main, "Braced"))
+            WaitFor(Function() driver.Done)
+            Assert.True(driver.Done)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheWizardSavesAnOpenPageAsAWebsiteEntryTitledAfterIt()
         Environment.SetEnvironmentVariable("PWDVAULT_OPEN_PAGES", Path.Combine(Folder, "login.html") & ";" & PageAt("done.html"))
         Dim main As frmMain = Started(NewVault())

@@ -60,7 +60,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub AnEntryWithoutCategoryIsRefusedWithItsMessage()
+    Public Sub AnEntryWithoutCategoryIsRefusedWithItsMessageAndKeptForTheChoice()
         Dim main As frmMain = UnlockedMain()
         main.NewCat("Mail", 41, "", True)
         Dim f As frmNewPass = main.NewEntry(True)
@@ -71,6 +71,11 @@ Public Class MainWindowTests
         End Using
         main.LoadTreeView()
         Assert.Equal(0, main.tvwRoot.Nodes(0).Nodes.Count)
+        Assert.True(f.Visible)
+        Assert.Equal("Nowhere", f.txtDesc.Text)
+        Choose(f.cmbCategory, "Mail")
+        f.btnOk.PerformClick()
+        Assert.Equal("Nowhere", Entry(main, "Nowhere").desc)
     End Sub
 
     <Fact>

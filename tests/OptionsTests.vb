@@ -174,6 +174,6 @@ Public Class OptionsTests
             Command(main, main.btnAbout)
             Assert.True(driver.Done)
         End Using
-        Assert.EndsWith(Application.ProductVersion, version)
+        Assert.EndsWith("Version   " & GetType(frmMain).Assembly.GetName().Version.ToString(3), version)
     End Sub
 End Class
