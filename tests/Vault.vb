@@ -164,11 +164,18 @@ Public Class Driver
         Return Function(f As Form) TypeOf f Is frmSplash
     End Function
 
+    ''' <summary>The login, once it is usable: enabled, its password empty and no splash over it.</summary>
+    Private Shared Function Usable(ByVal f As Form) As frmLogin
+        Dim form As frmLogin = TryCast(f, frmLogin)
+        If form Is Nothing OrElse Not form.Enabled OrElse form.txtPWD.Text <> "" OrElse Open(Of frmSplash)() IsNot Nothing Then Return Nothing
+        Return form
+    End Function
+
     ''' <summary>Types into the login once it is usable and presses OK.</summary>
     Public Shared Function LogIn(ByVal pwd As String, Optional ByVal again As String = Nothing) As Func(Of Form, Boolean)
         Return Function(f As Form)
-                   Dim form As frmLogin = TryCast(f, frmLogin)
-                   If form Is Nothing OrElse Not form.Enabled OrElse form.txtPWD.Text <> "" OrElse Open(Of frmSplash)() IsNot Nothing Then Return False
+                   Dim form As frmLogin = Usable(f)
+                   If form Is Nothing Then Return False
                    form.txtPWD.Text = pwd
                    If again IsNot Nothing Then form.txtReEnter.Text = again
                    form.cmdOK.PerformClick()
@@ -183,8 +190,8 @@ Public Class Driver
     ''' </summary>
     Public Shared Function Keys(ByVal ParamArray typed As String()) As Func(Of Form, Boolean)
         Return Function(f As Form)
-                   Dim form As frmLogin = TryCast(f, frmLogin)
-                   If form Is Nothing OrElse Not form.Enabled OrElse form.txtPWD.Text <> "" OrElse Open(Of frmSplash)() IsNot Nothing Then Return False
+                   Dim form As frmLogin = Usable(f)
+                   If form Is Nothing Then Return False
                    Dim commands As New List(Of String)
                    For Each piece As String In typed
                        commands.Add(If(piece.StartsWith("{"), "xdotool key " & piece.Trim("{"c, "}"c), "xdotool type " & piece))
