@@ -22,8 +22,8 @@ Public Class BrowserTests
         Return New Uri(file).AbsoluteUri
     End Function
 
-    Private Function WithEntry(ByVal url As String, ByVal loginMode As Integer) As frmMain
-        Dim main As frmMain = UnlockedMain()
+    Private Function WithEntry(ByVal url As String, ByVal loginMode As Integer, Optional ByVal main As frmMain = Nothing) As frmMain
+        If main Is Nothing Then main = UnlockedMain()
         main.NewCat("Web", 41, "", True)
         main.LoadTreeView()
         main.mode = "insert"
@@ -99,6 +99,36 @@ Public Class BrowserTests
             WaitFor(Function() driver.Done)
             Assert.True(driver.Done)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SendKeysWithoutASavedSequenceLeavesTheProgramRunningOnADesktop()
+        ' A user's steps on a desktop: type into an entry form and cancel it, then Launch. Without
+        ' MONO_WINFORMS_XIM_STYLE=disabled (the README's commands set it), Mono's X input method
+        ' ends the program natively on the Alt keys that webpage.SendKeys sends, about every
+        ' second run.
+        Dim manager As Process = WindowManager()
+        Try
+            Dim main As frmMain = WithEntry(PageAt("done.html"), 1, Started(NewVault()))
+            For attempt As Integer = 1 To 4
+                Dim form As frmNewPass = main.NewEntry(True)
+                form.Activate()
+                form.txtDesc.Focus()
+                Process.Start("xdotool", "type x").WaitForExit()
+                WaitFor(Function() form.txtDesc.Text <> "", 3)
+                form.btnCancel.PerformClick()
+                Pick(main, "Site")
+                Dim sent As Boolean = False
+                ' Raised after the program's own handler, which sends the keys.
+                AddHandler main.Launch(Entry(main, "Site")).mIE.DocumentComplete, Sub(pDisp As Object, ByRef url As Object) sent = True
+                WaitFor(Function() sent)
+                Assert.True(sent)
+            Next
+            Assert.True(main.Visible)
+            main.Close()
+        Finally
+            manager.Kill()
+        End Try
     End Sub
 
     <Fact>
