@@ -32,14 +32,6 @@ Public Class BrowserTests
         Return main
     End Function
 
-    Private Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10)
-        Dim until As Date = Now.AddSeconds(seconds)
-        While Not condition() AndAlso Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
     <Fact>
     Public Sub AutoLoginSubmitsTheTextFieldBeforeThePasswordAndStopsTheTimer()
         Dim main As frmMain = WithEntry(PageAt("login.html"), 0)
@@ -71,18 +63,18 @@ Public Class BrowserTests
         seq.SaveSeq(id, "{TAB}", 2)
         seq.SaveSeq(id, "{PASSWORD}", 3)
         ' Keys go to the active window, which needs a window manager.
-        Dim manager As Process = WindowManager()
-        Dim target As New Form
-        Dim field As New TextBox With {.Multiline = True, .AcceptsTab = True}
-        target.Controls.Add(field)
-        target.Show()
-        target.Activate()
-        field.Focus()
-        main.Launch(Entry(main, "Site"))
-        WaitFor(Function() field.Text.EndsWith("p4ss"))
-        Assert.Equal("bob" & vbTab & "p4ss", field.Text)
-        target.Close()
-        manager.Kill()
+        OnADesktop(Sub()
+                       Dim target As New Form
+                       Dim field As New TextBox With {.Multiline = True, .AcceptsTab = True}
+                       target.Controls.Add(field)
+                       target.Show()
+                       target.Activate()
+                       field.Focus()
+                       main.Launch(Entry(main, "Site"))
+                       WaitFor(Function() field.Text.EndsWith("p4ss"))
+                       Assert.Equal("bob" & vbTab & "p4ss", field.Text)
+                       target.Close()
+                   End Sub)
     End Sub
 
     <Fact>
@@ -107,28 +99,25 @@ Public Class BrowserTests
         ' MONO_WINFORMS_XIM_STYLE=disabled (the README's commands set it), Mono's X input method
         ' ends the program natively on the Alt keys that webpage.SendKeys sends, about every
         ' second run.
-        Dim manager As Process = WindowManager()
-        Try
-            Dim main As frmMain = WithEntry(PageAt("done.html"), 1, Started(NewVault()))
-            For attempt As Integer = 1 To 4
-                Dim form As frmNewPass = main.NewEntry(True)
-                form.Activate()
-                form.txtDesc.Focus()
-                Process.Start("xdotool", "type x").WaitForExit()
-                WaitFor(Function() form.txtDesc.Text <> "", 3)
-                form.btnCancel.PerformClick()
-                Pick(main, "Site")
-                Dim sent As Boolean = False
-                ' Raised after the program's own handler, which sends the keys.
-                AddHandler main.Launch(Entry(main, "Site")).mIE.DocumentComplete, Sub(pDisp As Object, ByRef url As Object) sent = True
-                WaitFor(Function() sent)
-                Assert.True(sent)
-            Next
-            Assert.True(main.Visible)
-            main.Close()
-        Finally
-            manager.Kill()
-        End Try
+        OnADesktop(Sub()
+                       Dim main As frmMain = WithEntry(PageAt("done.html"), 1, Started(NewVault()))
+                       For attempt As Integer = 1 To 4
+                           Dim form As frmNewPass = main.NewEntry(True)
+                           form.Activate()
+                           form.txtDesc.Focus()
+                           Process.Start("xdotool", "type x").WaitForExit()
+                           WaitFor(Function() form.txtDesc.Text <> "", 3)
+                           form.btnCancel.PerformClick()
+                           Pick(main, "Site")
+                           Dim sent As Boolean = False
+                           ' Raised after the program's own handler, which sends the keys.
+                           AddHandler main.Launch(Entry(main, "Site")).mIE.DocumentComplete, Sub(pDisp As Object, ByRef url As Object) sent = True
+                           WaitFor(Function() sent)
+                           Assert.True(sent)
+                       Next
+                       Assert.True(main.Visible)
+                       main.Close()
+                   End Sub)
     End Sub
 
     <Fact>

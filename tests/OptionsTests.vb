@@ -59,10 +59,7 @@ Public Class OptionsTests
         main.tmrClipboard.Interval = 300
         Pick(main, "Home mail")
         Assert.Equal("pa55", Clipboard.GetText())
-        Dim until As Date = Now.AddSeconds(3)
-        While Clipboard.ContainsText() AndAlso Now < until
-            Application.DoEvents()
-        End While
+        WaitFor(Function() Not Clipboard.ContainsText(), 3)
         Assert.False(Clipboard.ContainsText())
     End Sub
 
@@ -71,10 +68,7 @@ Public Class OptionsTests
         main.LockonMin = True
         Using driver As New Driver(steps)
             main.WindowState = FormWindowState.Minimized
-            Dim until As Date = Now.AddSeconds(15)
-            While (Not driver.Done OrElse (main.WindowState <> FormWindowState.Normal AndAlso Not main.IsDisposed)) AndAlso Now < until
-                Application.DoEvents()
-            End While
+            WaitFor(Function() driver.Done AndAlso (main.WindowState = FormWindowState.Normal OrElse main.IsDisposed), 15)
             Assert.True(driver.Done)
         End Using
     End Sub
@@ -82,39 +76,30 @@ Public Class OptionsTests
     <Fact>
     Public Sub LockOnMinimizeAsksForTheMasterPasswordAgainAndCancelEnds()
         ' Minimizing needs a window manager, as a desktop has; the start runs under it too.
-        Dim manager As Process = WindowManager()
-        Try
-            Dim main As frmMain = Started(NewVault())
-            Minimize(main, Driver.Keys("wrong", "{Return}"), Driver.Refused(), Driver.Keys("secret1", "{Return}"))
-            Assert.True(main.Visible AndAlso main.Enabled)
-            Assert.Equal(FormWindowState.Normal, main.WindowState)
-            Minimize(main, Driver.Cancel())
-            Assert.True(main.IsDisposed)
-        Finally
-            manager.Kill()
-        End Try
+        OnADesktop(Sub()
+                       Dim main As frmMain = Started(NewVault())
+                       Minimize(main, Driver.Keys("wrong", "{Return}"), Driver.Refused(), Driver.Keys("secret1", "{Return}"))
+                       Assert.True(main.Visible AndAlso main.Enabled)
+                       Assert.Equal(FormWindowState.Normal, main.WindowState)
+                       Minimize(main, Driver.Cancel())
+                       Assert.True(main.IsDisposed)
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub ACancelledPrintExportCheckLeavesTheNextUnlockWorking()
-        Dim manager As Process = WindowManager()
-        Try
-            Dim main As frmMain = Started(NewVault())
-            Using driver As New Driver(Driver.Cancel())
-                Command(main, main.btnPrint)
-                Dim until As Date = Now.AddSeconds(10)
-                While Not driver.Done AndAlso Now < until
-                    Application.DoEvents()
-                End While
-                Assert.True(driver.Done)
-            End Using
-            Minimize(main, Driver.Keys("secret1", "{Return}"))
-            Assert.True(main.Visible AndAlso main.Enabled)
-            Assert.Equal(FormWindowState.Normal, main.WindowState)
-            main.Close()
-        Finally
-            manager.Kill()
-        End Try
+        OnADesktop(Sub()
+                       Dim main As frmMain = Started(NewVault())
+                       Using driver As New Driver(Driver.Cancel())
+                           Command(main, main.btnPrint)
+                           WaitFor(Function() driver.Done)
+                           Assert.True(driver.Done)
+                       End Using
+                       Minimize(main, Driver.Keys("secret1", "{Return}"))
+                       Assert.True(main.Visible AndAlso main.Enabled)
+                       Assert.Equal(FormWindowState.Normal, main.WindowState)
+                       main.Close()
+                   End Sub)
     End Sub
 
     <Fact>

@@ -8,15 +8,12 @@ Public Class StartTests
         Dim main As New frmMain
         main.ConnectionString = ConnectionFor(file)
         ' On a desktop, with a window manager: the splash goes, and the login has the keyboard.
-        Dim manager As Process = WindowManager()
-        Try
-            Using driver As New Driver(Driver.Splash(), Driver.Keys("secret1", "{Tab}", "secret1", "{Return}"), Driver.Keys("wrong", "{Return}"), Driver.Refused(), Driver.Keys("secret1", "{Return}"))
-                main.Show()
-                Assert.True(driver.Done)
-            End Using
-        Finally
-            manager.Kill()
-        End Try
+        OnADesktop(Sub()
+                       Using driver As New Driver(Driver.Splash(), Driver.Keys("secret1", "{Tab}", "secret1", "{Return}"), Driver.Keys("wrong", "{Return}"), Driver.Refused(), Driver.Keys("secret1", "{Return}"))
+                           main.Show()
+                           Assert.True(driver.Done)
+                       End Using
+                   End Sub)
         Assert.True(main.RunProgram)
         Assert.True(main.Visible AndAlso main.Enabled)
         Assert.Equal(1L, Query(file, "SELECT count(*) FROM keys"))

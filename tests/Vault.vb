@@ -210,6 +210,15 @@ Public Class Driver
 End Class
 
 Public Module Forms
+    ''' <summary>Lets the forms run until the condition holds or the seconds are up.</summary>
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10)
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not condition() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
     Public Function Open(Of T As Form)() As T
         For Each f As Form In Application.OpenForms
             If TypeOf f Is T AndAlso f.Visible Then Return CType(f, T)
@@ -250,12 +259,16 @@ Public Module Commands
         GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.ToolBar1, {New ToolBarButtonClickEventArgs(button)})
     End Sub
 
-    ''' <summary>openbox on the test's display, for what needs a window manager; Kill it after.</summary>
-    Public Function WindowManager() As Process
+    ''' <summary>Runs the steps with openbox on the test's display, as a desktop has a window manager.</summary>
+    Public Sub OnADesktop(ByVal steps As Action)
         Dim manager As Process = Process.Start("openbox")
         Threading.Thread.Sleep(1500)
-        Return manager
-    End Function
+        Try
+            steps()
+        Finally
+            manager.Kill()
+        End Try
+    End Sub
 
     ''' <summary>The program's start on a new vault, up to the unlocked main window.</summary>
     Public Function Started(ByVal file As String, Optional ByVal newMaster As Boolean = True) As frmMain
