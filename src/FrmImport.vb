@@ -679,7 +679,7 @@ Public Class frmImport
     End Sub
 
     Private Sub btnBrowseCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowseCSV.Click
-        OpenFileDialog1.InitialDirectory = Environment.SpecialFolder.MyComputer
+        OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyComputer)
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Me.txtDirCSV.Text = Me.OpenFileDialog1.FileName
         End If
@@ -699,7 +699,7 @@ Public Class frmImport
 
             adapter.Fill(table)
             PB2.Minimum = 0
-            PB2.Maximum = table.Rows.Count - 1
+            PB2.Maximum = Math.Max(table.Rows.Count - 1, 0)
             For i As Integer = 0 To table.Rows.Count - 1
                 Application.DoEvents()
                 ' Add the category to the new database

@@ -47,6 +47,7 @@ Public Class WebPageBitmap
         Finally
             zeroimage.Dispose()
             zeroimage = Nothing
+            graphics.Dispose()
             ' Disposes the browser, so each instance gives one bitmap: call GetIt first and
             ' neither method again afterwards.
             MyBrowser.Dispose()

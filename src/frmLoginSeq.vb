@@ -17,8 +17,8 @@ Public Class frmLoginSeq
 #End Region
     Public Sub SaveSequence()
         'Save all the Key Strokes and the order in which they are to be executed
-        'Always remove the existing sequence before insertion
-        DeleteSeq(PwdID)
+        'Always remove the existing sequence before insertion; if that fails, nothing is saved
+        If Not DeleteSeq(PwdID) Then Exit Sub
         Dim KeySeq As ListViewItem
         Dim seqcount As Integer = 0
         For Each KeySeq In LstLoginSeq.Items
@@ -34,12 +34,11 @@ Public Class frmLoginSeq
     ''' remaining steps are still inserted.
     ''' </summary>
     Public Function SaveSeq(ByVal pwdid As Integer, ByVal keystroke As String, ByVal sequence As Integer)
-
+        Dim myConn As New OleDbConnection(ConnectionString)
         Try
             Dim query As String
             query = "INSERT INTO loginseq ( pwd_id, keystroke,  seq) values (?, ?, ?)"
 
-            Dim myConn As New OleDbConnection(ConnectionString)
             myConn.Open()
             Dim myCmd As New OleDbCommand(query, myConn)
             ' OLE DB binds the ? placeholders by position, not by name, so these three Add calls
@@ -57,23 +56,29 @@ Public Class frmLoginSeq
             MsgBox(ex.Message, MsgBoxStyle.Critical, "SQL Error")
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "General Error")
+        Finally
+            myConn.Dispose()
         End Try
     End Function
-    Public Sub DeleteSeq(ByVal id As Integer)
+    Public Function DeleteSeq(ByVal id As Integer) As Boolean
+        Dim myConn As New OleDbConnection(ConnectionString)
         Try
             Dim query As String
             query = "DELETE from LoginSeq  WHERE pwd_id = " & id
 
-            Dim myConn As New OleDbConnection(ConnectionString)
             myConn.Open()
             Dim myCmd As New OleDbCommand(query, myConn)
             Dim myRows As Integer = myCmd.ExecuteNonQuery()
             myConn.Close()
             myCmd.Dispose()
             myConn.Dispose()
+            Return True
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "SQL Error")
+        Finally
+            myConn.Dispose()
         End Try
-    End Sub
+    End Function
     Public Sub GetSequence(ByVal pwdid)
         Dim myConn As OleDbConnection
         Try
@@ -133,8 +138,10 @@ Public Class frmLoginSeq
         Catch ex As Exception
             MsgBox("Error encountered - " & ex.ToString)
         End Try
-        myConn.Close()
-        myConn.Dispose()
+        If myConn IsNot Nothing Then
+            myConn.Close()
+            myConn.Dispose()
+        End If
     End Sub
 
     Private Sub cmdUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUp.Click

@@ -212,9 +212,11 @@ Public Class frmNewPass
                 mainform.LoadTreeView()
                 mainform.StatusBar1.Panels(0).Text = "Password Saved"
             Catch ex As Exception
-                MsgBox("Error saving password", MsgBoxStyle.Information, "Password Edit")
+                MsgBox("Error saving password - " & ex.Message, MsgBoxStyle.Information, "Password Edit")
+                ' The form stays open with what was typed, to save again.
+                Cursor = Cursors.Default
+                Exit Sub
             End Try
-            ' This sits after the Try block so the wait cursor is reset even when saving fails.
             Cursor = Cursors.Default
         End If
         Me.Close()

@@ -227,13 +227,15 @@ Public Class frmNewWebsite
             'update user
             mainform.StatusBar1.Panels(0).Text = "Password Saved"
         Catch ex As Exception
-            MsgBox("Error saving password", MsgBoxStyle.Information, "Password Edit")
+            MsgBox("Error saving password - " & ex.Message, MsgBoxStyle.Information, "Password Edit")
+            ' The form stays open with what was typed, to save again.
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End Try
 
-        ' This is reset after the Try, so the cursor is restored on failure too.
         Me.Cursor = Cursors.Default
 
-        ' The form closes whether or not the save succeeded.
+        ' The form closes once the save succeeded.
         Me.Close()
 
     End Sub

@@ -92,8 +92,10 @@ Public Class options
             MsgBox("Error encountered - " + oExcept.ToString())
         End Try
 
-        cnDatabase.Close()
-        cnDatabase.Dispose()
+        If cnDatabase IsNot Nothing Then
+            cnDatabase.Close()
+            cnDatabase.Dispose()
+        End If
     End Sub
 
     Sub SetOptions()

@@ -7,6 +7,8 @@ Public Class print
     Dim mformMain As frmMain
     WithEvents docToPrint As New PrintDocument
     Dim ExportString As String
+    ' Where the next printed page starts in txtOutput's text.
+    Dim PrintFrom As Integer
 
     Public Sub New()
         InitializeComponent()
@@ -71,8 +73,17 @@ Public Class print
                         ByVal e As System.Drawing.Printing.PrintPageEventArgs) _
                         Handles docToPrint.PrintPage
         Dim thisFont As New Font("Arial", 12, FontStyle.Regular)
-        ' The whole text is drawn in one call on a single page.
-        e.Graphics.DrawString(Me.txtOutput.Text, thisFont, Brushes.Black, 10, 10)
+        ' Each page takes the whole lines that fit on it; the rest goes on the next page.
+        Dim area As New RectangleF(10, 10, e.MarginBounds.Width, e.MarginBounds.Height)
+        Dim wholeLines As New StringFormat(StringFormatFlags.LineLimit)
+        Dim fitted, lines As Integer
+        Dim rest As String = Me.txtOutput.Text.Substring(PrintFrom)
+        e.Graphics.MeasureString(rest, thisFont, area.Size, wholeLines, fitted, lines)
+        e.Graphics.DrawString(rest.Substring(0, fitted), thisFont, Brushes.Black, area, wholeLines)
+        thisFont.Dispose()
+        PrintFrom += fitted
+        e.HasMorePages = PrintFrom < Me.txtOutput.Text.Length
+        If Not e.HasMorePages Then PrintFrom = 0
     End Sub
 
     Public Sub exportPWDs()
@@ -96,6 +107,9 @@ Public Class print
                 MsgBox("Please specify a single character delimiter", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
+        Else
+            MsgBox("Please select a delimiter", MsgBoxStyle.Exclamation)
+            Exit Sub
         End If
 
         Dim retstring As String
@@ -119,9 +133,15 @@ Public Class print
         For Each subnode In tnode.Nodes
             Dim objPwd As New pwdclass
             objPwd = subnode
-            retstring = retstring & tnode.Text & del & objPwd.desc & del & objPwd.DecryptValue(objPwd.f3) & del & objPwd.DecryptPwd & del & objPwd.URL & vbCrLf
+            retstring = retstring & Field(tnode.Text, del) & del & Field(objPwd.desc, del) & del & Field(objPwd.DecryptValue(objPwd.f3), del) & del & Field(objPwd.DecryptPwd, del) & del & Field(objPwd.URL, del) & vbCrLf
         Next
         GetPWDinfo = retstring
+    End Function
+
+    ' A value that holds the delimiter, a quote or a line break is quoted, its quotes doubled.
+    Private Function Field(ByVal value As String, ByVal del As String) As String
+        If value Is Nothing OrElse (value.IndexOf(del) < 0 AndAlso value.IndexOfAny({""""c, ControlChars.Cr, ControlChars.Lf}) < 0) Then Return value
+        Return """" & value.Replace("""", """""") & """"
     End Function
 
     Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox1.Enter

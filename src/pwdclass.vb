@@ -323,7 +323,7 @@ Public Class pwdclass
         objRSACrypto.ImportParameters(RSAparams)
         arrData = objRSACrypto.Decrypt(mEncryptedPwd, False)
         Dim objUnicodeConverter As UnicodeEncoding = New UnicodeEncoding()
-        Dim chrData As Char() = New Char(objUnicodeConverter.GetCharCount(arrData, 0, arrData.Length)) {}
+        Dim chrData As Char() = New Char(objUnicodeConverter.GetCharCount(arrData, 0, arrData.Length) - 1) {}
         objUnicodeConverter.GetDecoder().GetChars(arrData, 0, arrData.Length, chrData, 0)
         strData = ""
         Dim i As Integer

@@ -85,7 +85,7 @@ Public Class webpage
 
         If Me.mSigninSearch Then
             Me.mWizForm.txtURL.Tag = Me.mIE.Document.url
-            Me.mWizForm.txtURL.Text = Me.mIE.Document.url.substring(1, 10) & "..."
+            Me.mWizForm.txtURL.Text = Left(Me.mIE.Document.url, 10) & "..."
         Else
             If Not Me.CredentialsSent Then
                 mainForm.Timer2.Enabled = True
@@ -120,7 +120,8 @@ Public Class webpage
                         End Try
                     Next
                 End With
-                If mPasswordIdx Then
+                ' Only into a page of the entry's own site (scheme, host and port).
+                If mPasswordIdx AndAlso IsSameOrigin(mIE.Document.url, mURL) Then
                     SendCredentials(Me.mUsername, Me.mPassword)
                     CredentialsSent = True
                 End If
@@ -152,7 +153,7 @@ Public Class webpage
 
         If Me.mSigninSearch Then
             Me.mWizForm.txtURL.Tag = Me.mIE.Document.url
-            Me.mWizForm.txtURL.Text = Me.mIE.Document.url.substring(1, 10) & "..."
+            Me.mWizForm.txtURL.Text = Left(Me.mIE.Document.url, 10) & "..."
         Else
             If Not Me.CredentialsSent Then
                 mainForm.Timer2.Enabled = True
@@ -187,7 +188,8 @@ Public Class webpage
                         End Try
                     Next
                 End With
-                If mPasswordIdx Then
+                ' Only into a page of the entry's own site (scheme, host and port).
+                If mPasswordIdx AndAlso IsSameOrigin(mIE.Document.url, mURL) Then
                     SendCredentials(Me.mUsername, Me.mPassword)
                     CredentialsSent = True
                 End If
@@ -205,8 +207,8 @@ Public Class webpage
         'Sends the Keycodes for Form fill.
         Try
             System.Windows.Forms.SendKeys.SendWait(Me.mUsername)
-            'KEY PRESS ALT-TAB
-            System.Windows.Forms.SendKeys.SendWait("%{TAB}")
+            'KEY PRESS TAB, to the password field of the same page
+            System.Windows.Forms.SendKeys.SendWait("{TAB}")
             System.Windows.Forms.SendKeys.SendWait(Me.mPassword)
             'KEY PRESS for ALT ENTER
             System.Windows.Forms.SendKeys.SendWait("%{ENTER}")

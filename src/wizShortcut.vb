@@ -42,8 +42,8 @@ Public Class wizShortcut
 
 
     Private Sub wiz_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The main window stays hidden while the wizard is open; Finish and Cancel are the only
-        ' paths that show it again.
+        ' The main window stays hidden while the wizard is open; it shows again when the wizard
+        ' closes, by Finish, Cancel or the window's own close.
         mainform.Visible = False
         btnback.Enabled = False
         TabCnt.SelectedIndex = 0
@@ -202,6 +202,10 @@ Public Class wizShortcut
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         mainform.Visible = True
         Me.Close()
+    End Sub
+
+    Private Sub wizShortcut_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        mainform.Visible = True
     End Sub
 
     Private Sub TabCnt_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabCnt.SelectedIndexChanged

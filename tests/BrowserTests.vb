@@ -43,12 +43,18 @@ Public Class BrowserTests
     End Sub
 
     <Fact>
-    Public Sub APageWithoutPasswordFieldSendsNothingAndIsGivenUp()
+    Public Sub APageWithoutPasswordFieldOrOfAnotherSiteGetsNothingAndIsGivenUp()
         Dim main As frmMain = WithEntry(PageAt("nopass.html"), 0)
         Dim page As webpage = main.Launch(Entry(main, "Site"))
+        WaitFor(Function() page.mIE.Document IsNot Nothing)
+        Assert.Equal(PageAt("nopass.html"), page.mIE.Document.url)
+        ' The user moves on to another site's login page (host localhost): the entry's login is
+        ' not sent there, neither at once nor by Timer2.
+        Dim elsewhere As String = PageAt("login.html").Replace("file:///", "file://localhost/")
+        page.mIE.Navigate(elsewhere)
         WaitFor(Function() page.DocComplete)
         Assert.True(page.DocComplete)
-        Assert.Equal(PageAt("nopass.html"), page.mIE.Document.url)
+        Assert.Equal(elsewhere, page.mIE.Document.url)
         WaitFor(Function() Not main.Timer2.Enabled, 3)
         Assert.False(main.Timer2.Enabled)
     End Sub
@@ -145,6 +151,10 @@ Public Class BrowserTests
         Assert.True(main.Visible)
         Dim saved As pwdclass = Entry(main, "Welcome")
         Assert.Equal({"website", PageAt("done.html")}, {saved.Type, saved.URL})
+        ' Closed by the window's own close button: the main window comes back too.
+        Command(main, main.btnWizard)
+        Open(Of wizShortcut)().Close()
+        Assert.True(main.Visible)
         main.Close()
     End Sub
 

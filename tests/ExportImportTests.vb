@@ -33,6 +33,8 @@ Public Class ExportImportTests
         Dim form As print = PrintForm(Started(FileOf(Filled()), False))
         Assert.Equal(String.Join(vbCrLf, {"Banks", "    My bank", "        USERNAME: alice", "        PASSWORD: b4nk", "", "Mail", "    Home mail", "        USERNAME: bob", "        PASSWORD: m41l", "",
                                           "    Work mail", "        USERNAME: carol", "        PASSWORD: w0rk", "", ""}), form.txtOutput.Text)
+        ' A list longer than a page goes on over the next pages.
+        form.txtOutput.AppendText(String.Join(vbCrLf, Enumerable.Range(1, 150).Select(Function(i) "Line " & i)))
 
         Dim folder As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
         Dim before As Integer = If(Directory.Exists(folder), Directory.GetFiles(folder, "*.pdf").Length, 0)
@@ -53,6 +55,8 @@ Public Class ExportImportTests
         Dim printed As String = text.StandardOutput.ReadToEnd()
         Assert.Contains("USERNAME: carol", printed)
         Assert.Contains("PASSWORD: b4nk", printed)
+        Assert.Contains("Line 150", printed)
+        Assert.True(printed.Count(Function(c) c = vbFormFeed) >= 3)
         form.Close()
     End Sub
 
@@ -68,10 +72,21 @@ Public Class ExportImportTests
             Assert.True(driver.Done)
         End Using
 
-        Dim target As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
         form.cbOther.Checked = False
         form.cbSemi.Checked = True
-        ' The save dialog opens; the user's confirmation of a file name is its FileOk.
+        Assert.Equal({"CATEGORY;DESCRIPTION;USERNAME;PASSWORD;URL", "Banks;My bank;alice;b4nk;http://bank.example", "Mail;Home mail;bob;m41l;http://mail.example", "Mail;Work mail;carol;w0rk;http://work.example", "", ""},
+                     Exported(form))
+        ' A value that holds the delimiter is quoted, so the columns stay in place.
+        form.cbSemi.Checked = False
+        form.cbSpace.Checked = True
+        Assert.Equal({"CATEGORY DESCRIPTION USERNAME PASSWORD URL", "Banks ""My bank"" alice b4nk http://bank.example", "Mail ""Home mail"" bob m41l http://mail.example", "Mail ""Work mail"" carol w0rk http://work.example", "", ""},
+                     Exported(form))
+        form.Close()
+    End Sub
+
+    ''' <summary>Export: the save dialog opens; the user's confirmation of a file name is its FileOk.</summary>
+    Private Function Exported(ByVal form As print) As String()
+        Dim target As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
         Using driver As New Driver(Function(f As Form)
                                        If f.GetType().Name <> "DialogForm" Then Return False
                                        f.DialogResult = DialogResult.Cancel
@@ -82,10 +97,8 @@ Public Class ExportImportTests
         End Using
         form.SaveFileDialog1.FileName = target
         GetType(FileDialog).GetMethod("OnFileOk", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.SaveFileDialog1, {New ComponentModel.CancelEventArgs()})
-        Assert.Equal({"CATEGORY;DESCRIPTION;USERNAME;PASSWORD;URL", "Banks;My bank;alice;b4nk;http://bank.example", "Mail;Home mail;bob;m41l;http://mail.example", "Mail;Work mail;carol;w0rk;http://work.example", "", ""},
-                     File.ReadAllText(target).Split({vbCrLf, vbLf}, StringSplitOptions.None))
-        form.Close()
-    End Sub
+        Return File.ReadAllText(target).Split({vbCrLf, vbLf}, StringSplitOptions.None)
+    End Function
 
     <Fact>
     Public Sub ImportFromAnOlderVaultInsertsUpdatesAndSkipsByDate()

@@ -59,8 +59,20 @@ Public Class MainWindowTests
         Assert.Equal("website", Entry(main, "Webmail").Type)
     End Sub
 
+    ''' <summary>Save with the vault's file out of reach: the error shows and the form keeps what was typed.</summary>
+    Private Sub SaveWithoutTheVault(ByVal main As frmMain, ByVal form As Form, ByVal save As Button)
+        IO.File.Move(FileOf(main), FileOf(main) & ".away")
+        Using driver As New Driver(Driver.Answer("Error saving password"))
+            save.PerformClick()
+            Assert.True(driver.Done)
+            Assert.StartsWith("Error saving password - ", driver.Messages.Single())
+        End Using
+        IO.File.Move(FileOf(main) & ".away", FileOf(main))
+        Assert.True(form.Visible)
+    End Sub
+
     <Fact>
-    Public Sub AnEntryWithoutCategoryIsRefusedWithItsMessageAndKeptForTheChoice()
+    Public Sub AnEntryWithoutCategoryOrThatFailsToSaveIsKeptWithItsMessage()
         Dim main As frmMain = UnlockedMain()
         main.NewCat("Mail", 41, "", True)
         Dim f As frmNewPass = main.NewEntry(True)
@@ -74,8 +86,19 @@ Public Class MainWindowTests
         Assert.True(f.Visible)
         Assert.Equal("Nowhere", f.txtDesc.Text)
         Choose(f.cmbCategory, "Mail")
+        SaveWithoutTheVault(main, f, f.btnOk)
+        Assert.Equal("Nowhere", f.txtDesc.Text)
         f.btnOk.PerformClick()
         Assert.Equal("Nowhere", Entry(main, "Nowhere").desc)
+
+        Dim w As frmNewWebsite = main.NewEntry(False)
+        Choose(w.cmbCategory, "Mail")
+        w.txtDesc.Text = "Webmail"
+        SaveWithoutTheVault(main, w, w.btnOk)
+        Assert.Equal("Webmail", w.txtDesc.Text)
+        w.btnOk.PerformClick()
+        Assert.False(w.Visible)
+        Assert.Equal("website", Entry(main, "Webmail").Type)
     End Sub
 
     <Fact>
@@ -174,5 +197,22 @@ Public Class MainWindowTests
         again.PwdID = Entry(main, "Home mail").ID
         again.Show()
         Assert.Equal({"{TAB}", "{USERNAME}", "{1 SECOND DELAY}", "{PASSWORD}", "{ENTER}", "{TAB}"}, again.LstLoginSeq.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+
+        ' The old steps cannot be removed (the vault's file is out of reach): one message, the form
+        ' stays open, and nothing is added beside them.
+        again.LstLoginSeq.Items.Add("{ENTER}")
+        IO.File.Move(FileOf(main), FileOf(main) & ".away")
+        Using driver As New Driver(Function(box As Form)
+                                       If IsMessageBox(box) Then box.Close()
+                                       Return False
+                                   End Function)
+            again.cmdSave.PerformClick()
+            Assert.Single(driver.Messages)
+        End Using
+        IO.File.Move(FileOf(main) & ".away", FileOf(main))
+        Assert.True(again.Visible)
+        Assert.Equal(6L, Query(FileOf(main), "SELECT count(*) FROM loginseq"))
+        again.cmdSave.PerformClick()
+        Assert.Equal(7L, Query(FileOf(main), "SELECT count(*) FROM loginseq"))
     End Sub
 End Class
