@@ -61,6 +61,7 @@ Public Class print
                 PrintDialog1.Document = docToPrint
                 Dim res As DialogResult = PrintDialog1.ShowDialog()
                 If res = DialogResult.OK Then
+                    PrintFrom = 0
                     docToPrint.Print()
                 End If
             Case "export"
@@ -83,7 +84,6 @@ Public Class print
         thisFont.Dispose()
         PrintFrom += fitted
         e.HasMorePages = PrintFrom < Me.txtOutput.Text.Length
-        If Not e.HasMorePages Then PrintFrom = 0
     End Sub
 
     Public Sub exportPWDs()
