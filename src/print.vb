@@ -140,7 +140,7 @@ Public Class print
 
     ' A value that holds the delimiter, a quote or a line break is quoted, its quotes doubled.
     Private Function Field(ByVal value As String, ByVal del As String) As String
-        If value Is Nothing OrElse (value.IndexOf(del) < 0 AndAlso value.IndexOfAny({""""c, ControlChars.Cr, ControlChars.Lf}) < 0) Then Return value
+        If value Is Nothing OrElse (Not value.Contains(del) AndAlso value.IndexOfAny({""""c, ControlChars.Cr, ControlChars.Lf}) < 0) Then Return value
         Return """" & value.Replace("""", """""") & """"
     End Function
 
