@@ -72,10 +72,9 @@ Public Class wizShortcut
                 currentTab = currentTab - 1
                 TabCnt.SelectedIndex = currentTab
             Case "Finish"
-                SavePass()
-                ' SavePass only warns when no category is chosen, so in that case the wizard stays
-                ' open on the last tab.
-                If cmbCategory.SelectedItem IsNot Nothing Then
+                ' SavePass only warns when no category is chosen or the save fails, so in that case
+                ' the wizard stays open on the last tab.
+                If SavePass() Then
                     mainform.Visible = True
                     Me.Close()
                 End If
@@ -174,7 +173,7 @@ Public Class wizShortcut
 
     End Sub
 
-    Public Sub SavePass()
+    Public Function SavePass() As Boolean
         If cmbCategory.SelectedItem Is Nothing Then
             MsgBox("Please select a category", MsgBoxStyle.Information)
             cmbCategory.Select()
@@ -183,11 +182,17 @@ Public Class wizShortcut
         Else
             ' The mode is set before SaveWebsite runs.
             mainform.mode = "insert"
-            mainform.SaveWebsite(txtDesc.Text, cmbCategory.SelectedItem.id, lstBoxIEs.SelectedItem, txtComments.Text, 5, 1, txtTags.Text, PictureBoxThumb.Image)
+            Try
+                mainform.SaveWebsite(txtDesc.Text, cmbCategory.SelectedItem.id, lstBoxIEs.SelectedItem, txtComments.Text, 5, 1, txtTags.Text, PictureBoxThumb.Image)
+            Catch ex As Exception
+                MsgBox("Error saving website - " & ex.Message, MsgBoxStyle.Information)
+                Return False
+            End Try
             mainform.LoadTreeView()
             mainform.StatusBar1.Panels(0).Text = "Website Saved"
+            Return True
         End If
-    End Sub
+    End Function
 
     Private Sub btnNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNext.Click
         ' The button caption is the command. btnNext reads "Finish" on the last tab, so renaming

@@ -146,6 +146,14 @@ Public Class BrowserTests
         End Using
         Assert.True(wizard.Visible)
         Choose(wizard.cmbCategory, "Web")
+        ' A save that fails (the vault's file out of reach) shows why and keeps the wizard open.
+        File.Move(FileOf(main), FileOf(main) & ".away")
+        Using driver As New Driver(Driver.Answer("Error saving website - "))
+            wizard.btnNext.PerformClick()
+            Assert.True(driver.Done)
+        End Using
+        File.Move(FileOf(main) & ".away", FileOf(main))
+        Assert.True(wizard.Visible)
         wizard.btnNext.PerformClick()
         Assert.False(wizard.Visible)
         Assert.True(main.Visible)
