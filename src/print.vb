@@ -7,7 +7,7 @@ Public Class print
     Dim mformMain As frmMain
     WithEvents docToPrint As New PrintDocument
     Dim ExportString As String
-    ' Where the next printed page starts in txtOutput's text.
+    ' The line of txtOutput that the next printed page starts with.
     Dim PrintFrom As Integer
 
     Public Sub New()
@@ -74,16 +74,13 @@ Public Class print
                         ByVal e As System.Drawing.Printing.PrintPageEventArgs) _
                         Handles docToPrint.PrintPage
         Dim thisFont As New Font("Arial", 12, FontStyle.Regular)
-        ' Each page takes the whole lines that fit on it; the rest goes on the next page.
-        Dim area As New RectangleF(10, 10, e.MarginBounds.Width, e.MarginBounds.Height)
-        Dim wholeLines As New StringFormat(StringFormatFlags.LineLimit)
-        Dim fitted, lines As Integer
-        Dim rest As String = Me.txtOutput.Text.Substring(PrintFrom)
-        e.Graphics.MeasureString(rest, thisFont, area.Size, wholeLines, fitted, lines)
-        e.Graphics.DrawString(rest.Substring(0, fitted), thisFont, Brushes.Black, area, wholeLines)
+        ' Each page takes as many lines as fit in its margins; the rest goes on the next page.
+        Dim lines As String() = Me.txtOutput.Lines
+        Dim count As Integer = Math.Min(CInt(Math.Floor(e.MarginBounds.Height / thisFont.GetHeight(e.Graphics))), lines.Length - PrintFrom)
+        e.Graphics.DrawString(String.Join(vbCrLf, lines, PrintFrom, count), thisFont, Brushes.Black, 10, 10)
         thisFont.Dispose()
-        PrintFrom += fitted
-        e.HasMorePages = PrintFrom < Me.txtOutput.Text.Length
+        PrintFrom += count
+        e.HasMorePages = PrintFrom < lines.Length
     End Sub
 
     Public Sub exportPWDs()

@@ -55,7 +55,8 @@ Public Class ExportImportTests
         Dim printed As String = text.StandardOutput.ReadToEnd()
         Assert.Contains("USERNAME: carol", printed)
         Assert.Contains("PASSWORD: b4nk", printed)
-        Assert.Contains("Line 150", printed)
+        Dim printedLines As String() = printed.Split(vbLf(0), vbFormFeed(0)).Select(Function(line) line.Trim()).ToArray()
+        Assert.All(Enumerable.Range(1, 150), Sub(i) Assert.Contains("Line " & i, printedLines))
         Assert.True(printed.Count(Function(c) c = vbFormFeed) >= 3)
         form.Close()
     End Sub
