@@ -147,12 +147,12 @@ Public Class BrowserTests
         Assert.True(wizard.Visible)
         Choose(wizard.cmbCategory, "Web")
         ' A save that fails (the vault's file out of reach) shows why and keeps the wizard open.
-        File.Move(FileOf(main), FileOf(main) & ".away")
-        Using driver As New Driver(Driver.Answer("Error saving website - "))
-            wizard.btnNext.PerformClick()
-            Assert.True(driver.Done)
-        End Using
-        File.Move(FileOf(main) & ".away", FileOf(main))
+        WithoutTheVault(main, Sub()
+                                  Using driver As New Driver(Driver.Answer("Error saving website - "))
+                                      wizard.btnNext.PerformClick()
+                                      Assert.True(driver.Done)
+                                  End Using
+                              End Sub)
         Assert.True(wizard.Visible)
         wizard.btnNext.PerformClick()
         Assert.False(wizard.Visible)

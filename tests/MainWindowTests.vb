@@ -61,13 +61,13 @@ Public Class MainWindowTests
 
     ''' <summary>Save with the vault's file out of reach: the error shows and the form keeps what was typed.</summary>
     Private Sub SaveWithoutTheVault(ByVal main As frmMain, ByVal form As Form, ByVal save As Button)
-        IO.File.Move(FileOf(main), FileOf(main) & ".away")
-        Using driver As New Driver(Driver.Answer("Error saving password"))
-            save.PerformClick()
-            Assert.True(driver.Done)
-            Assert.StartsWith("Error saving password - ", driver.Messages.Single())
-        End Using
-        IO.File.Move(FileOf(main) & ".away", FileOf(main))
+        WithoutTheVault(main, Sub()
+                                  Using driver As New Driver(Driver.Answer("Error saving password"))
+                                      save.PerformClick()
+                                      Assert.True(driver.Done)
+                                      Assert.StartsWith("Error saving password - ", driver.Messages.Single())
+                                  End Using
+                              End Sub)
         Assert.True(form.Visible)
     End Sub
 
@@ -201,15 +201,15 @@ Public Class MainWindowTests
         ' The old steps cannot be removed (the vault's file is out of reach): one message, the form
         ' stays open, and nothing is added beside them.
         again.LstLoginSeq.Items.Add("{ENTER}")
-        IO.File.Move(FileOf(main), FileOf(main) & ".away")
-        Using driver As New Driver(Function(box As Form)
-                                       If IsMessageBox(box) Then box.Close()
-                                       Return False
-                                   End Function)
-            again.cmdSave.PerformClick()
-            Assert.Single(driver.Messages)
-        End Using
-        IO.File.Move(FileOf(main) & ".away", FileOf(main))
+        WithoutTheVault(main, Sub()
+                                  Using driver As New Driver(Function(box As Form)
+                                                                 If IsMessageBox(box) Then box.Close()
+                                                                 Return False
+                                                             End Function)
+                                      again.cmdSave.PerformClick()
+                                      Assert.Single(driver.Messages)
+                                  End Using
+                              End Sub)
         Assert.True(again.Visible)
         Assert.Equal(6L, Query(FileOf(main), "SELECT count(*) FROM loginseq"))
         again.cmdSave.PerformClick()

@@ -28,6 +28,16 @@ Public Module Vault
         Return main.ConnectionString.Split(";"c)(2).Substring(12).Replace("\", "/")
     End Function
 
+    ''' <summary>Runs the steps with the vault's file out of reach, then puts it back.</summary>
+    Public Sub WithoutTheVault(ByVal main As frmMain, ByVal steps As Action)
+        IO.File.Move(FileOf(main), FileOf(main) & ".away")
+        Try
+            steps()
+        Finally
+            IO.File.Move(FileOf(main) & ".away", FileOf(main))
+        End Try
+    End Sub
+
     Public Function Query(ByVal file As String, ByVal sql As String) As Object
         Using conn As New SqliteConnection("Data Source=" & file)
             conn.Open()
