@@ -238,7 +238,7 @@ Public Class pwdclass
         Dim objRMCrypto As RijndaelManaged = New RijndaelManaged()
         Dim ByteConverter As ASCIIEncoding = New ASCIIEncoding()
         Dim arrData As Byte()
-        Dim dys As CryptoStream
+        Dim cs As CryptoStream
         Dim strData As String
 
 
@@ -247,20 +247,20 @@ Public Class pwdclass
             key = f5
             iv = f2
 
-            Dim ictEncryptor As ICryptoTransform = _
+            Dim ictDecryptor As ICryptoTransform = _
                 objRMCrypto.CreateDecryptor(key, iv)
 
             Dim objMemoryStream As MemoryStream = _
                 New MemoryStream(EncryptedPWD)
 
 
-            dys = New CryptoStream(objMemoryStream, _
-             ictEncryptor, _
+            cs = New CryptoStream(objMemoryStream, _
+             ictDecryptor, _
              CryptoStreamMode.Read)
 
             arrData = New Byte(EncryptedPWD.Length) {}
 
-            strData = ByteConverter.GetString(arrData, 0, dys.Read(arrData, 0, arrData.Length))
+            strData = ByteConverter.GetString(arrData, 0, cs.Read(arrData, 0, arrData.Length))
 
         Catch ex As Exception
 
@@ -277,7 +277,7 @@ Public Class pwdclass
         Dim objRMCrypto As RijndaelManaged = New RijndaelManaged()
         Dim ByteConverter As ASCIIEncoding = New ASCIIEncoding()
         Dim arrData As Byte()
-        Dim dys As CryptoStream
+        Dim cs As CryptoStream
         Dim strData As String
 
         Try
@@ -285,19 +285,19 @@ Public Class pwdclass
             key = f5
             iv = f2
 
-            Dim ictEncryptor As ICryptoTransform = _
+            Dim ictDecryptor As ICryptoTransform = _
                 objRMCrypto.CreateDecryptor(key, iv)
 
             Dim objMemoryStream As MemoryStream = _
                 New MemoryStream(TheValue)
 
-            dys = New CryptoStream(objMemoryStream, _
-             ictEncryptor, _
+            cs = New CryptoStream(objMemoryStream, _
+             ictDecryptor, _
              CryptoStreamMode.Read)
 
             arrData = New Byte(TheValue.Length) {}
 
-            strData = ByteConverter.GetString(arrData, 0, dys.Read(arrData, 0, arrData.Length))
+            strData = ByteConverter.GetString(arrData, 0, cs.Read(arrData, 0, arrData.Length))
 
         Catch ex As Exception
 
@@ -320,7 +320,6 @@ Public Class pwdclass
         Dim arrData As Byte()
         Dim strData As String
 
-        objRSACrypto.ImportParameters(RSAparams)
         arrData = objRSACrypto.Decrypt(mEncryptedPwd, False)
         Dim objUnicodeConverter As UnicodeEncoding = New UnicodeEncoding()
         Dim chrData As Char() = New Char(objUnicodeConverter.GetCharCount(arrData, 0, arrData.Length) - 1) {}
