@@ -130,8 +130,6 @@ Public Class frmLogin
         Dim strDecPWD As String
         Dim abytePwd() As Byte
         Dim ASCII As New System.Text.ASCIIEncoding()
-        Dim rm As New RijndaelManaged
-
         Dim blnSameBytes As Boolean
 
         Try
@@ -242,12 +240,8 @@ Public Class frmLogin
         Dim ms As MemoryStream
         Dim ASCII As New System.Text.ASCIIEncoding()
         Dim rm As New RijndaelManaged
-        Dim abyteKey(), abyteIV() As Byte
 
         Try
-            abyteKey = theKey
-            abyteIV = theIV
-
             cryptoT = rm.CreateDecryptor(theKey, theIV)
             ' The memory stream that will hold the encrypted bytes
             ms = New MemoryStream(TheValue)
