@@ -118,8 +118,8 @@ Public Class frmImport
         Dim mycon As OleDbConnection
         Dim myCmd As OleDbCommand
         Dim myReader As OleDbDataReader
-        Dim LglId As Integer
-        LglId = -1
+        Dim CatId As Integer
+        CatId = -1
 
         Try
             mySQLstring = "SELECT id FROM category where title = ?"
@@ -135,7 +135,7 @@ Public Class frmImport
             CatString = ""
             While myReader.Read()
                 Try
-                    LglId = CType(myReader("id"), Integer)
+                    CatId = CType(myReader("id"), Integer)
                 Catch ex As Exception
                 End Try
 
@@ -145,7 +145,7 @@ Public Class frmImport
 
         mycon.Close()
         mycon.Dispose()
-        Return LglId
+        Return CatId
     End Function
 
     ''' <summary>
@@ -714,19 +714,19 @@ Public Class frmImport
                 ' Add all accounts to the new database
 
                 ' only added if the description and password are not empty
-                Dim catpwd As String = ""
+                Dim category As String = ""
                 Dim pwd As String = ""
                 Dim username As String = ""
                 Dim description As String = ""
                 Dim url As String = ""
 
                 Try
-                    catpwd = table.Rows(i).Item("category").ToString
+                    category = table.Rows(i).Item("category").ToString
                 Catch ex As Exception
 
                 End Try
                 Try
-                    pwd = table.Rows(i).Item("description").ToString
+                    description = table.Rows(i).Item("description").ToString
                 Catch ex As Exception
 
                 End Try
@@ -736,7 +736,7 @@ Public Class frmImport
 
                 End Try
                 Try
-                    description = table.Rows(i).Item("password").ToString
+                    pwd = table.Rows(i).Item("password").ToString
                 Catch ex As Exception
 
                 End Try
@@ -745,10 +745,7 @@ Public Class frmImport
                 Catch ex As Exception
 
                 End Try
-                ' The local names are crossed with the columns they read (pwd holds the
-                ' description column and description holds the password column). They are passed
-                ' in crossed positions, so each value reaches the matching parameter.
-                AddPasswordsCSV(catpwd, pwd, username, description, url, mynewCatId)
+                AddPasswordsCSV(category, description, username, pwd, url, mynewCatId)
                 PB2.Value = i
                 Application.DoEvents()
             Next i
