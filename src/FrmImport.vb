@@ -55,7 +55,6 @@ Public Class frmImport
 
         Dim mySQLstring As String
         Dim mycon As OleDbConnection
-        Dim item As System.Windows.Forms.TreeNode
         Dim myCmd As OleDbCommand
         Try
             Dim myDataReader As OleDbDataReader
@@ -70,8 +69,6 @@ Public Class frmImport
 
             PB1.Maximum = 50
 
-            Dim counter As String
-            counter = ""
             While myDataReader.Read()
                 Try
                     ' Maximum is fixed at 50. After 50 categories the increment throws and the
@@ -131,8 +128,6 @@ Public Class frmImport
             myCmd.Parameters.AddWithValue("@title", theTitle)
             myReader = myCmd.ExecuteReader()
 
-            Dim CatString As String
-            CatString = ""
             While myReader.Read()
                 Try
                     CatId = CType(myReader("id"), Integer)
@@ -169,8 +164,6 @@ Public Class frmImport
             myCmd.Parameters.AddWithValue("@title", theTitle)
             myReader = myCmd.ExecuteReader()
 
-            Dim CatString As String
-            CatString = ""
             While myReader.Read()
                 Try
                     CatId = CType(myReader("id"), Integer)
@@ -204,7 +197,6 @@ Public Class frmImport
             myCmd.Parameters.AddWithValue("@title", catTitle)
             myReader = myCmd.ExecuteReader()
 
-            Dim CatString As String
             If myReader.HasRows = True Then
                 While myReader.Read()
                     Dim r As New pwdclass
@@ -265,16 +257,6 @@ Public Class frmImport
                         r.UpdateDate = "1/1/1980"
                     End Try
                     ' here we check the password to see if it is an insert, an update, or skip
-                    Dim username As String = r.DecryptValue(r.f3)
-                    Dim pwd As String = r.DecryptValue(r.EncryptedPWD)
-                    Dim description As String = r.desc
-                    Dim website As String = r.DecryptValue(r.f4)
-                    ' This also catches Nothing returned by DecryptValue for a missing or
-                    ' undecryptable f4.
-                    If website = Nothing Then
-                        website = ""
-                    End If
-                    Dim url As String = r.URL.ToString
                     Dim theCheck As PasswordCheck
                     theCheck = checkPassword(r)
                     pwdResult = theCheck.theAction
@@ -462,10 +444,8 @@ Public Class frmImport
         Dim myCmd As OleDbCommand
         Dim myReader As OleDbDataReader
 
-        Dim encodedbytes() As Byte
         Dim clearbytes() As Byte
         Dim encAry As New System.Text.ASCIIEncoding()
-        Dim rm As New RijndaelManaged
 
         Dim theValue As String
         Try
@@ -569,12 +549,6 @@ Public Class frmImport
         Dim rm As New RijndaelManaged
         Try
 
-            Dim tempKey() As Byte
-            Dim tempIV() As Byte
-
-            tempKey = theKey
-            tempIV = theIV
-
             'Create the memory stream and filter
             Dim myMemstream As New System.IO.MemoryStream(TheValue)
 
@@ -631,7 +605,6 @@ Public Class frmImport
     ' here we log the messages
     Public Sub LogMsg(ByVal theMsg As String)
         Dim li As New ListItem
-        Dim StrCount As String
         li.Value = theMsg
         lstLog.Items.Add(li)
 
@@ -641,7 +614,6 @@ Public Class frmImport
 
     Public Sub LogMsgCSV(ByVal theMsg As String)
         Dim li As New ListItem
-        Dim StrCount As String
         li.Value = theMsg
         LstLogCSV.Items.Add(li)
 
