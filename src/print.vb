@@ -41,8 +41,7 @@ Public Class print
         Dim subnodes As TreeNode
         For Each subnodes In thenode.Nodes
             Me.txtOutput.AppendText("    " & subnodes.Text & vbCrLf)
-            Dim objPwd As New pwdclass
-            objPwd = subnodes
+            Dim objPwd As pwdclass = subnodes
             Me.txtOutput.AppendText("        USERNAME: " & objPwd.DecryptValue(objPwd.f3) & vbCrLf)
             Me.txtOutput.AppendText("        PASSWORD: " & objPwd.DecryptPwd & vbCrLf)
             Me.txtOutput.AppendText(vbCrLf)
@@ -84,22 +83,22 @@ Public Class print
     End Sub
 
     Public Sub exportPWDs()
-        Dim blah As String
+        Dim delimiter As String
         ' The boxes are not exclusive, so the first checked one wins, in the order Tab, Semicolon,
         ' Comma, Space, Other.
         If Me.cbTab.Checked = True Then
-            blah = vbTab
+            delimiter = vbTab
         ElseIf Me.cbSemi.Checked = True Then
-            blah = ";"
+            delimiter = ";"
         ElseIf Me.cbComma.Checked = True Then
-            blah = ","
+            delimiter = ","
         ElseIf Me.cbSpace.Checked = True Then
-            blah = " "
+            delimiter = " "
         ElseIf Me.cbOther.Checked = True Then
             ' Other needs exactly one character; anything else shows a message and exports
             ' nothing.
             If Len(Me.txtOther.Text) = 1 Then
-                blah = Me.txtOther.Text
+                delimiter = Me.txtOther.Text
             Else
                 MsgBox("Please specify a single character delimiter", MsgBoxStyle.Exclamation)
                 Exit Sub
@@ -112,10 +111,10 @@ Public Class print
         Dim retstring As String
         ' Keep these five headings in step with the field order in GetPWDinfo, e.g. with ";" this
         ' gives "CATEGORY;DESCRIPTION;USERNAME;PASSWORD;URL".
-        retstring = "CATEGORY" & blah & "DESCRIPTION" & blah & "USERNAME" & blah & "PASSWORD" & blah & "URL" & vbCrLf
+        retstring = "CATEGORY" & delimiter & "DESCRIPTION" & delimiter & "USERNAME" & delimiter & "PASSWORD" & delimiter & "URL" & vbCrLf
         Dim objNode As TreeNode
         For Each objNode In formMain.tvwRoot.Nodes
-            retstring = retstring & GetPWDinfo(objNode, blah)
+            retstring = retstring & GetPWDinfo(objNode, delimiter)
         Next objNode
         ' Kept for SaveFileDialog1_FileOk, which writes the file only if the user confirms a name.
         ExportString = retstring
@@ -128,8 +127,7 @@ Public Class print
         ' Only the direct children of a category are exported, and a category with none adds no
         ' line.
         For Each subnode In tnode.Nodes
-            Dim objPwd As New pwdclass
-            objPwd = subnode
+            Dim objPwd As pwdclass = subnode
             retstring = retstring & Field(tnode.Text, del) & del & Field(objPwd.desc, del) & del & Field(objPwd.DecryptValue(objPwd.f3), del) & del & Field(objPwd.DecryptPwd, del) & del & Field(objPwd.URL, del) & vbCrLf
         Next
         GetPWDinfo = retstring
