@@ -56,30 +56,30 @@ Public Class options
             cnDatabase = New OleDbConnection(mainform.ConnectionString)
             cnDatabase.Open()
             cmd = New OleDbCommand(strSQL, cnDatabase)
-            Dim visitorReader As OleDbDataReader = cmd.ExecuteReader
-            While visitorReader.Read
-                If visitorReader("lockonmin") Then
+            Dim optionsReader As OleDbDataReader = cmd.ExecuteReader
+            While optionsReader.Read
+                If optionsReader("lockonmin") Then
                     cblockonMin.Checked = True
                     mainform.LockonMin = True
                 Else
                     cblockonMin.Checked = False
                     mainform.LockonMin = False
                 End If
-                If visitorReader("hidepass") Then
+                If optionsReader("hidepass") Then
                     cbHidePass.Checked = True
                     mainform.HidePass = True
                 Else
                     cbHidePass.Checked = False
                     mainform.HidePass = False
                 End If
-                If visitorReader("copytoclip") Then
+                If optionsReader("copytoclip") Then
                     cbCopyToClip.Checked = True
                     mainform.CopyToClip = True
                 Else
                     cbCopyToClip.Checked = False
                     mainform.CopyToClip = False
                 End If
-                If visitorReader("clearclipafter2") Then
+                If optionsReader("clearclipafter2") Then
                     cbClearClip.Checked = True
                     mainform.ClearClipAfter2 = True
                 Else
