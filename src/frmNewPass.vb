@@ -238,7 +238,7 @@ Public Class frmNewPass
 
     Private Sub cmdPwdGen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPwdGen.Click
         Dim objpwdGen As New pwdGenerator
-        objpwdGen.formMain = Me
+        objpwdGen.formNewPass = Me
         objpwdGen.Visible = True
     End Sub
 

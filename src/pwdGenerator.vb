@@ -14,7 +14,7 @@ Public Class pwdGenerator
     End Sub
 
     Dim mfrmNewPass As frmNewPass
-    Public Property formMain() As frmNewPass
+    Public Property formNewPass() As frmNewPass
         Get
             Return mfrmNewPass
         End Get
@@ -77,17 +77,17 @@ Public Class pwdGenerator
         Dim randNum As New System.Security.Cryptography.RNGCryptoServiceProvider()
         Dim randBytes(3) As Byte
 
-        Dim sngMinNumCharacters As Integer
-        Dim sngMaxNumCharacters As Integer
-        Dim sngMinLowerCaseCharacters As Integer
-        Dim sngMinUpperCase As Integer
+        Dim MinNumCharacters As Integer
+        Dim MaxNumCharacters As Integer
+        Dim MinLowerCaseCharacters As Integer
+        Dim MinUpperCase As Integer
 
         Dim iUpperBounds As Integer
 
-        sngMinNumCharacters = 48
-        sngMaxNumCharacters = 57
-        sngMinLowerCaseCharacters = 97
-        sngMinUpperCase = 65
+        MinNumCharacters = 48
+        MaxNumCharacters = 57
+        MinLowerCaseCharacters = 97
+        MinUpperCase = 65
 
         Dim iNextChar As Integer
         Dim Dot As Integer
@@ -105,46 +105,46 @@ Public Class pwdGenerator
         MinSpecialChar = 33
         MaxSpecialChar = 47
 
-        Dim RVArray As String
+        Dim strResult As String
         Dim i As Integer = 0
-        RVArray = ""
+        strResult = ""
 
         While i < iLength
-            ' choose a character between iLower and iUpper inclusive
+            ' choose a character between MinSpecialChar and iUpperBounds inclusive
             randNum.GetBytes(randBytes)
             iNextChar = MinSpecialChar + CInt(BitConverter.ToUInt32(randBytes, 0) Mod CUInt(iUpperBounds - MinSpecialChar + 1))
 
             If incLower = False And incSpecial = False Then
-                If iNextChar >= sngMinNumCharacters And iNextChar <= sngMaxNumCharacters Or iNextChar >= sngMinUpperCase And iNextChar <= 90 Then
-                    RVArray = RVArray & Chr(iNextChar)
+                If iNextChar >= MinNumCharacters And iNextChar <= MaxNumCharacters Or iNextChar >= MinUpperCase And iNextChar <= 90 Then
+                    strResult = strResult & Chr(iNextChar)
                     i += 1
                 End If
             ElseIf incLower = True And incSpecial = False Then
-                If iNextChar >= sngMinNumCharacters And iNextChar <= sngMaxNumCharacters Or iNextChar >= sngMinUpperCase And iNextChar <= 90 Or iNextChar >= sngMinLowerCaseCharacters And iNextChar <= 122 Then
-                    RVArray = RVArray & Chr(iNextChar)
+                If iNextChar >= MinNumCharacters And iNextChar <= MaxNumCharacters Or iNextChar >= MinUpperCase And iNextChar <= 90 Or iNextChar >= MinLowerCaseCharacters And iNextChar <= iUpperBounds Then
+                    strResult = strResult & Chr(iNextChar)
                     i += 1
                 End If
             ElseIf incLower = False And incSpecial = True Then
-                If iNextChar >= sngMinNumCharacters And iNextChar <= sngMaxNumCharacters Or iNextChar >= sngMinUpperCase And iNextChar <= 90 Or iNextChar >= MinSpecialChar And iNextChar <= MaxSpecialChar And iNextChar <> Dot And iNextChar <> Comma And iNextChar <> Apos And iNextChar <> Quot Then
-                    RVArray = RVArray & Chr(iNextChar)
+                If iNextChar >= MinNumCharacters And iNextChar <= MaxNumCharacters Or iNextChar >= MinUpperCase And iNextChar <= 90 Or iNextChar >= MinSpecialChar And iNextChar <= MaxSpecialChar And iNextChar <> Dot And iNextChar <> Comma And iNextChar <> Apos And iNextChar <> Quot Then
+                    strResult = strResult & Chr(iNextChar)
                     i += 1
                 End If
             ElseIf incLower = True And incSpecial = True Then
-                If iNextChar >= sngMinNumCharacters And iNextChar <= sngMaxNumCharacters Or iNextChar >= sngMinUpperCase And iNextChar <= 90 Or iNextChar >= MinSpecialChar And iNextChar <= MaxSpecialChar And iNextChar <> Dot And iNextChar <> Comma And iNextChar <> Apos And iNextChar <> Quot Or iNextChar >= sngMinLowerCaseCharacters And iNextChar <= 122 Then
-                    RVArray = RVArray & Chr(iNextChar)
+                If iNextChar >= MinNumCharacters And iNextChar <= MaxNumCharacters Or iNextChar >= MinUpperCase And iNextChar <= 90 Or iNextChar >= MinSpecialChar And iNextChar <= MaxSpecialChar And iNextChar <> Dot And iNextChar <> Comma And iNextChar <> Apos And iNextChar <> Quot Or iNextChar >= MinLowerCaseCharacters And iNextChar <= iUpperBounds Then
+                    strResult = strResult & Chr(iNextChar)
                     i += 1
                 End If
             End If
 
         End While
 
-        RandomString = RVArray
+        RandomString = strResult
 
     End Function
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
-        If Not formMain Is Nothing Then
-            formMain.txtpassword.Text = txtPwd.Text
+        If Not formNewPass Is Nothing Then
+            formNewPass.txtpassword.Text = txtPwd.Text
         ElseIf Not formWiz Is Nothing Then
             formWiz.txtPass.Text = txtPwd.Text
             formWiz.txtlog.Text = formWiz.txtlog.Text & "You have updated the password...the updated password will be sent back to your browser when you click Next"
