@@ -138,20 +138,20 @@ Public Class frmNewWebsite
 
     End Property
 
-    Private Sub NewPass_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim iConds As Integer = 0
+    Private Sub frmNewWebsite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim iconIndex As Integer = 0
 
         'Load icons
         Dim icon As Image
         For Each icon In ILicons.Images
 
-            iConds += 1
+            iconIndex += 1
 
             ' The counter is raised before this check, so image indexes 1 to 40 are offered and
             ' index 0 never is. With 53 images in ILicons, 40 items are listed.
-            If iConds >= 1 And iConds <= 40 Then
+            If iconIndex >= 1 And iconIndex <= 40 Then
                 Dim LVI As New ListViewItem
-                LVI.ImageIndex = iConds
+                LVI.ImageIndex = iconIndex
                 LVicons.Items.Add(LVI)
             End If
         Next
