@@ -41,7 +41,7 @@ Public Class wizShortcut
     End Property
 
 
-    Private Sub wiz_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub wizShortcut_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The main window stays hidden while the wizard is open; it shows again when the wizard
         ' closes, by Finish, Cancel or the window's own close.
         mainform.Visible = False
@@ -142,8 +142,8 @@ Public Class wizShortcut
         Dim theSite As String = lstBoxIEs.SelectedItem
         Me.Cursor = Cursors.WaitCursor
         ' The last two arguments match the 133x100 size of PictureBoxThumb.
-        Dim GetIcon As GetSiteThumbnail = New GetSiteThumbnail(theSite, 640, 480, 133, 100)
-        PictureBoxThumb.Image = GetIcon.GetBitmap
+        Dim thumbnail As GetSiteThumbnail = New GetSiteThumbnail(theSite, 640, 480, 133, 100)
+        PictureBoxThumb.Image = thumbnail.GetBitmap
         Me.Cursor = Cursors.Default
     End Sub
 
