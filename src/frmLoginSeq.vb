@@ -47,7 +47,7 @@ Public Class frmLoginSeq
             ' A Nothing keystroke is stored as an empty string.
             myCmd.Parameters.AddWithValue("@keystroke", If(keystroke, String.Empty))
             myCmd.Parameters.AddWithValue("@seq", sequence)
-            Dim myRows As Integer = myCmd.ExecuteNonQuery()
+            myCmd.ExecuteNonQuery()
             myConn.Close()
             myCmd.Dispose()
             myConn.Dispose()
@@ -68,7 +68,7 @@ Public Class frmLoginSeq
 
             myConn.Open()
             Dim myCmd As New OleDbCommand(query, myConn)
-            Dim myRows As Integer = myCmd.ExecuteNonQuery()
+            myCmd.ExecuteNonQuery()
             myConn.Close()
             myCmd.Dispose()
             myConn.Dispose()
@@ -147,30 +147,29 @@ Public Class frmLoginSeq
     Private Sub cmdUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUp.Click
         Try
             Dim item As ListViewItem
-            Dim iCount As Int32 = (LstLoginSeq.Items.Count - 1)
             Dim sKey As String
             Dim sValue As String
-            Dim test1 As New ListViewItem
+            Dim selectedItem As New ListViewItem
             For Each item In LstLoginSeq.SelectedItems
-                test1 = item
+                selectedItem = item
             Next
 
             ' The first step cannot move further up, so the click does nothing there.
-            If Not test1.Index = 0 Then
-                sValue = test1.Text
-                sKey = test1.Tag
+            If Not selectedItem.Index = 0 Then
+                sValue = selectedItem.Text
+                sKey = selectedItem.Tag
 
                 ' Only Text and Tag are swapped; the ListViewItem objects keep their positions.
                 ' The selection then moves to the neighbouring item so repeated clicks keep moving
                 ' the same step.
-                test1.Text = LstLoginSeq.Items(item.Index - 1).Text
-                test1.Tag = LstLoginSeq.Items(item.Index - 1).Tag
+                selectedItem.Text = LstLoginSeq.Items(item.Index - 1).Text
+                selectedItem.Tag = LstLoginSeq.Items(item.Index - 1).Tag
                 LstLoginSeq.Items(item.Index - 1).Text = sValue
                 LstLoginSeq.Items(item.Index - 1).Tag = sKey
 
 
                 LstLoginSeq.Items(item.Index - 1).Selected = True
-                test1.Selected = False
+                selectedItem.Selected = False
                 LstLoginSeq.Focus()
             End If
         Catch ex As Exception
@@ -181,28 +180,28 @@ Public Class frmLoginSeq
     Private Sub cmdDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDown.Click
         Try
             Dim item As ListViewItem
-            Dim iCount As Int32 = (LstLoginSeq.Items.Count - 1)
+            Dim lastIndex As Int32 = (LstLoginSeq.Items.Count - 1)
             Dim sKey As String
             Dim sValue As String
-            Dim test1 As New ListViewItem
+            Dim selectedItem As New ListViewItem
 
 
             For Each item In LstLoginSeq.SelectedItems
-                test1 = item
+                selectedItem = item
             Next
 
-            ' iCount is the last index, so the final step cannot move further down.
-            If Not test1.Index = iCount Then
-                sValue = test1.Text
-                sKey = test1.Tag
+            ' The final step cannot move further down.
+            If Not selectedItem.Index = lastIndex Then
+                sValue = selectedItem.Text
+                sKey = selectedItem.Tag
 
-                test1.Text = LstLoginSeq.Items(item.Index + 1).Text
-                test1.Tag = LstLoginSeq.Items(item.Index + 1).Tag
+                selectedItem.Text = LstLoginSeq.Items(item.Index + 1).Text
+                selectedItem.Tag = LstLoginSeq.Items(item.Index + 1).Tag
                 LstLoginSeq.Items(item.Index + 1).Text = sValue
                 LstLoginSeq.Items(item.Index + 1).Tag = sKey
 
                 LstLoginSeq.Items(item.Index + 1).Selected = True
-                test1.Selected = False
+                selectedItem.Selected = False
                 LstLoginSeq.Focus()
             End If
         Catch ex As Exception
