@@ -95,23 +95,23 @@ Public Class webpage
                     Exit Sub
                 End If
 
-                Dim i0 As Integer
+                Dim i As Integer
                 Dim FormPasswordAt As Integer = 0
                 Dim lvi As ListViewItem
                 With mIE.Document.documentelement.all
-                    For i0 = 1 To .Length
+                    For i = 1 To .Length
                         lvi = New ListViewItem
                         Try
-                            If (.item(i0).type = "text" Or .item(i0).type = "password" Or .item(i0).type = "textarea" Or .item(i0).type = "submit") Then
-                                lvi.Text = "number:" & i0 & "-" & .item(i0).name & " type: " & .item(i0).type
-                                If .item(i0).type = "password" Then
-                                    mPasswordIdx = i0
+                            If (.item(i).type = "text" Or .item(i).type = "password" Or .item(i).type = "textarea" Or .item(i).type = "submit") Then
+                                lvi.Text = "number:" & i & "-" & .item(i).name & " type: " & .item(i).type
+                                If .item(i).type = "password" Then
+                                    mPasswordIdx = i
                                     mUsernameIdx = FormPasswordAt
                                 Else
-                                    If .item(i0).type = "submit" Then
-                                        mSubmitIdx = i0
+                                    If .item(i).type = "submit" Then
+                                        mSubmitIdx = i
                                     Else
-                                        FormPasswordAt = i0
+                                        FormPasswordAt = i
                                     End If
                                 End If
                             End If
@@ -163,23 +163,23 @@ Public Class webpage
                     Exit Sub
                 End If
 
-                Dim i0 As Integer
+                Dim i As Integer
                 Dim FormPasswordAt As Integer = 0
                 Dim lvi As ListViewItem
                 With mIE.Document.documentelement.all
-                    For i0 = 1 To .Length
+                    For i = 1 To .Length
                         lvi = New ListViewItem
                         Try
-                            If (.item(i0).type = "text" Or .item(i0).type = "password" Or .item(i0).type = "textarea" Or .item(i0).type = "submit") Then
-                                lvi.Text = "number:" & i0 & "-" & .item(i0).name & " type: " & .item(i0).type
-                                If .item(i0).type = "password" Then
-                                    mPasswordIdx = i0
+                            If (.item(i).type = "text" Or .item(i).type = "password" Or .item(i).type = "textarea" Or .item(i).type = "submit") Then
+                                lvi.Text = "number:" & i & "-" & .item(i).name & " type: " & .item(i).type
+                                If .item(i).type = "password" Then
+                                    mPasswordIdx = i
                                     mUsernameIdx = FormPasswordAt
                                 Else
-                                    If .item(i0).type = "submit" Then
-                                        mSubmitIdx = i0
+                                    If .item(i).type = "submit" Then
+                                        mSubmitIdx = i
                                     Else
-                                        FormPasswordAt = i0
+                                        FormPasswordAt = i
                                     End If
                                 End If
                             End If
