@@ -1,5 +1,5 @@
 Public Class frmSplash
-    Private m_MainForm As frmLogin
+    Private m_LoginForm As frmLogin
     Private m_MainProgramReady As Boolean
 
     Public Sub ShowAbout(ByVal frm As frmMain)
@@ -7,12 +7,12 @@ Public Class frmSplash
     End Sub
 
     Public Sub ShowSplash(ByVal frm As frmLogin)
-        m_MainForm = frm
-        ' The main form stays disabled while the splash shows, and as Owner it keeps the splash
+        m_LoginForm = frm
+        ' The login stays disabled while the splash shows, and as Owner it keeps the splash
         ' above it.
-        m_MainForm.Enabled = False
+        m_LoginForm.Enabled = False
         m_MainProgramReady = False
-        Me.Owner = m_MainForm
+        Me.Owner = m_LoginForm
         ' OK is hidden only in splash mode; the about box keeps it, and it is also the
         ' AcceptButton.
         cmdOk.Visible = False
@@ -27,9 +27,9 @@ Public Class frmSplash
         ' Dispose, as Close does nothing while the login shows modally (Mono with a window manager).
         Call Me.Dispose()
         If m_MainProgramReady Then
-            m_MainForm.Enabled = True
+            m_LoginForm.Enabled = True
             ' The login was activated while disabled: its password field takes the keyboard now.
-            m_MainForm.txtPWD.Focus()
+            m_LoginForm.txtPWD.Focus()
         End If
     End Sub
 
@@ -38,7 +38,7 @@ Public Class frmSplash
         ' A disabled timer means the 5 second tick has already fired.
         If tmrSplash.Enabled = False Then
             ' Time limit has expired 
-            m_MainForm.Enabled = True ' Enable main form
+            m_LoginForm.Enabled = True ' Enable the login
             Call Me.Close()
         End If
     End Sub
@@ -53,7 +53,7 @@ Public Class frmSplash
         Call o.Beep()
     End Sub
 
-    Private Sub cmdOk_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOk.Click
+    Private Sub cmdOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         Call Me.Close()
     End Sub
 
