@@ -25,28 +25,27 @@ Public Class WebPageBitmap
     End Sub
     Public Function DrawBitmap(ByVal theight As Integer, ByVal twidth As Integer) As Bitmap
         Dim tempbitmap As Bitmap
-        Dim z As New Bitmap(Me.Width, Me.Height)
+        Dim capture As New Bitmap(Me.Width, Me.Height)
         Dim rec As New Rectangle(0, 0, Me.Width, Me.Height)
         Dim graphics As System.Drawing.Graphics
-        MyBrowser.DrawToBitmap(z, rec)
-        Dim zeroimage As Image = z
+        MyBrowser.DrawToBitmap(capture, rec)
 
         ' DrawBitmap takes height first, but the Bitmap constructor takes width first.
-        Dim myimage As Image = New Bitmap(twidth, theight, zeroimage.PixelFormat)
+        Dim myimage As Image = New Bitmap(twidth, theight, capture.PixelFormat)
         graphics = graphics.FromImage(myimage)
         graphics.CompositingQuality = CompositingQuality.HighSpeed
         graphics.SmoothingMode = SmoothingMode.HighSpeed
         graphics.InterpolationMode = InterpolationMode.HighQualityBilinear
         Dim rec2 As New Rectangle(0, 0, twidth, theight)
         ' Stretches the whole capture to the thumbnail without keeping aspect ratio.
-        graphics.DrawImage(zeroimage, rec2)
+        graphics.DrawImage(capture, rec2)
         Try
             tempbitmap = myimage
         Catch ex As Exception
             ' nothing
         Finally
-            zeroimage.Dispose()
-            zeroimage = Nothing
+            capture.Dispose()
+            capture = Nothing
             graphics.Dispose()
             ' Disposes the browser, so each instance gives one bitmap: call GetIt first and
             ' neither method again afterwards.
