@@ -445,7 +445,7 @@ Public Class frmImport
         Dim myReader As OleDbDataReader
 
         Dim clearbytes() As Byte
-        Dim encAry As New System.Text.ASCIIEncoding()
+        Dim ASCII As New System.Text.ASCIIEncoding()
 
         Dim theValue As String
         Try
@@ -465,12 +465,12 @@ Public Class frmImport
                 ' The f3 field of the master row is a check value. Only the right key decrypts it
                 ' to the text "master", and only then is the stored password decrypted and
                 ' compared.
-                If ByteCompare(encAry.GetBytes(theValue), encAry.GetBytes("master")) Then
-                    clearbytes = encAry.GetBytes(txtPWD.Text)
+                If ByteCompare(ASCII.GetBytes(theValue), ASCII.GetBytes("master")) Then
+                    clearbytes = ASCII.GetBytes(txtPWD.Text)
                     theValue = DecryptValue(CType(myReader("pwd"), Byte()), MakeKey(txtPWD.Text, CType(myReader("f1"), Byte())), CType(myReader("f2"), Byte()))
                     ' Both checks have to pass. When several rows have catid 0, the last row
                     ' decides the result, and with no rows the function returns False.
-                    If ByteCompare(clearbytes, encAry.GetBytes(theValue)) Then
+                    If ByteCompare(clearbytes, ASCII.GetBytes(theValue)) Then
                         VerifyPWD = True
                         ' This key is derived the same way as the test key above and is reused for
                         ' every entry in the import.
@@ -542,7 +542,7 @@ Public Class frmImport
     End Function
 
     Function DecryptValue(ByVal TheValue As Byte(), ByVal theKey() As Byte, ByVal theIV() As Byte) As String
-        Dim encAry As New System.Text.ASCIIEncoding()
+        Dim ASCII As New System.Text.ASCIIEncoding()
         Dim DecryptedData As String
         Dim clearbytes() As Byte
         ' RijndaelManaged defaults to 128-bit blocks, so theIV must be 16 bytes long.
@@ -560,7 +560,7 @@ Public Class frmImport
             myDecstream.Read(clearbytes, 0, clearbytes.Length)
 
             'Return the ASCII encoded result
-            DecryptedData = encAry.GetString(clearbytes)
+            DecryptedData = ASCII.GetString(clearbytes)
         Catch ex As Exception
         End Try
         ' When decryption throws, DecryptedData was never assigned and Nothing is returned.
